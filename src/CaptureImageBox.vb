@@ -1,0 +1,362 @@
+Namespace CaptureScreen
+Partial Public Class CaptureImageBox
+    Inherits System.Windows.Forms.Form
+    Private CaptureStartFlag As Boolean = False '是否开始选定截图区域
+    Private CaptureDoneFlag As Boolean = False
+    Private CaptureStartPosition As Point '选定截图区域的起始定位
+    Private CaptureDonePosition As Point '选定截图区域的结束定位
+    Private PrimitiveImage As Image '原始的截图
+    Private _ColorStyle As Color = Color.FromArgb(180, 0, 0, 200)
+
+    Private CaptureImageTemp As Bitmap '截图的临时副本
+    Private Capture_G As Graphics '截图的Graphics
+    Private Capture_Pen As Pen = New Pen(_ColorStyle, 2)
+    Private Capture_GFirstCreate As Boolean = False '截图的Graphics是否已经创建
+    Private CaptureDestRect As Rectangle '选择截图区域的矩形
+    Private CaptureLastDestRect As Rectangle = New Rectangle
+    Private _Image As Bitmap = Nothing '输出的截图
+    Private CaptureRegion1InFlag, CaptureRegion2InFlag, CaptureRegion3InFlag, CaptureRegion4InFlag As Boolean
+    Private DrawLastPosition As Point
+    Private Draw_G As Graphics
+    Private DrawImageTemp As Bitmap = Nothing
+    Private DrawLineFlag, DrawTextFlag, DrawEllipseFlag, DrawRectangularFlag, DrawArrowFlag As Boolean
+    Private DrawStartFlag As Boolean = False
+    Private DrawStartPosition As Point
+    Private DrawDestRect As Rectangle
+    Private DrawLastDestRect As Rectangle
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler PictureBoxImage.MouseDown, AddressOf PictureBoxImage_MouseDown
+        AddHandler PictureBoxImage.MouseMove, AddressOf PictureBoxImage_MouseMove
+    End Sub
+
+#Region "属性及方法"
+    ''' <summary>
+    ''' Stays Nothing unless OK or Save created it.
+    ''' </summary>
+    Public ReadOnly Property Image() As Bitmap
+        Get
+            Return _Image
+        End Get
+    End Property
+    ''' <summary>
+    ''' The form keeps the passed image as the original and disposes it on close. Tinting happens on
+    ''' a separate Bitmap copy.
+    ''' </summary>
+    Public WriteOnly Property BoxImage() As Image
+        Set(ByVal value As Image)
+            PrimitiveImage = CType(value, Image)
+            CaptureImageTemp = New Bitmap(value)
+            PictureBoxImage.Image = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Read when the first timer tick builds the tint and the pen, and each time the toolbar or
+    ''' color box is shown.
+    ''' </summary>
+    Public Property ColorStyle() As Color
+        Get
+            Return _ColorStyle
+        End Get
+        Set(ByVal value As Color)
+            _ColorStyle = value
+        End Set
+    End Property
+#End Region
+
+    Private Sub CaptureImageBox_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The disposals run in order inside one Try. The first one that throws, for example on a
+        ' field still Nothing, ends the sequence silently. _Image is not disposed because the
+        ' caller reads it through Image after closing.
+        Try
+            PrimitiveImage.Dispose()
+            PictureBoxImage.Image.Dispose()
+            CaptureImageTemp.Dispose()
+            Capture_G.Dispose()
+            Capture_Pen.Dispose()
+            DrawImageTemp.Dispose()
+            Draw_G.Dispose()
+        Catch ex As Exception
+        End Try
+
+    End Sub
+    Private Sub CaptureImageBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        TopMost = True
+        ShowInTaskbar = False
+        WindowState = FormWindowState.Maximized
+        SelectColorBox.Visible = False
+        SelectToolBox.Visible = False
+        CaptureStartFlag = False
+        CaptureDoneFlag = False
+        PictureBoxImage.Image = PrimitiveImage
+        CaptureStartPosition = New Point
+        CaptureDonePosition = New Point
+        TimerFormLoaded.Interval = 50
+        TimerFormLoaded.Enabled = True
+
+    End Sub
+
+    Private Sub TimerFormLoaded_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerFormLoaded.Tick
+        ' Disabled first so the tick runs once; the timer is disposed at the end.
+        TimerFormLoaded.Enabled = False
+        Capture_G = PictureBoxImage.CreateGraphics
+        Try
+            ' A pen with alpha 100 and a width equal to the image height, drawn across the middle
+            ' row, tints the whole working copy in one stroke. For a 1920x1080 image, a 1080-pixel
+            ' pen runs along y = 540 from x = 0 to 1920. PrimitiveImage keeps the untinted pixels.
+            Capture_Pen = New Pen(Color.FromArgb(100, _ColorStyle.R, _ColorStyle.G, _ColorStyle.B), CInt(CaptureImageTemp.Height))
+            Dim _graphics As Graphics = Graphics.FromImage(CaptureImageTemp)
+            _graphics.DrawLine(Capture_Pen, 0, CInt(CaptureImageTemp.Height / 2), CInt(CaptureImageTemp.Width), CInt(CaptureImageTemp.Height / 2))
+            PictureBoxImage.Image = CaptureImageTemp
+            ' Restores the 2-pixel outline pen after the tint. Its width sets the outline in Paint
+            ' and the inset of the text area.
+            Capture_Pen = New Pen(_ColorStyle, 2)
+            _graphics.Dispose()
+        Catch ex As Exception
+        End Try
+        lblStartCaptureRemind.BackColor = BackColor
+        lblStartCaptureRemind.Text = "点击鼠标左键开始截图,在你需要的" & vbLf & "部分拖出矩形区域截取;如果取消截" & vbLf & "图,点击鼠标右键退出"
+
+        lblStartCaptureRemind.Location = New Point(MousePosition.X + 8, MousePosition.Y + 15)
+        lblStartCaptureRemind.Visible = True
+        TimerFormLoaded.Dispose()
+    End Sub
+
+
+    ''' <summary>
+    ''' Whenever another window is activated, the form takes back top-most status and focus, so it
+    ''' stays in front until it closes.
+    ''' </summary>
+    Private Sub CaptureImageBox_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+        TopMost = True
+        Activate()
+    End Sub
+
+    ''' <summary>
+    ''' Forces the form back to maximized and on top.
+    ''' </summary>
+    Private Sub CaptureImageBox_MinimumSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MinimumSizeChanged
+        WindowState = FormWindowState.Maximized
+        TopMost = True
+    End Sub
+
+
+    Private Sub PictureBoxImage_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxImage.MouseClick
+        ' A right click takes the same path as the Cancel button: DialogResult Cancel, then Close.
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            SelectToolBox_e_btnCancel_Click(Nothing, Nothing)
+        End If
+    End Sub
+
+
+    Private Sub PictureBoxImage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxImage.Paint
+        If CaptureDoneFlag Then
+            Dim rectTemp As Rectangle
+            rectTemp = New Rectangle(0, 0, Me.Width, CaptureDestRect.Y - CInt(Capture_Pen.Width / 2))
+            e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
+            rectTemp = New Rectangle(0, 0, CaptureDestRect.X - CInt(Capture_Pen.Width / 2), Me.Height)
+            e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
+            rectTemp = New Rectangle(0, CaptureDestRect.Y + CaptureDestRect.Height, CaptureDestRect.X - CInt(Capture_Pen.Width / 2), Me.Height - CaptureDestRect.Height)
+            e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
+            rectTemp = New Rectangle(CaptureDestRect.X + CaptureDestRect.Width, 0, Me.Width - CaptureDestRect.X - CaptureDestRect.Width, Me.Height)
+            ' The untinted original drawn into the selection makes the chosen area stand out
+            ' against the dimmed rest.
+            e.Graphics.DrawImage(PrimitiveImage, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
+
+            e.Graphics.DrawRectangle(Capture_Pen, CaptureDestRect)
+        End If
+    End Sub
+
+    Private Sub txtDrawText_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDrawText.LostFocus
+        ' Focus moving to the OK button is skipped here because that button's Click commits the
+        ' text itself. This keeps the text from being drawn twice.
+        If btnDrawTextOk.Focused Then
+            Exit Sub
+        End If
+        btnDrawTextOk_Click(Nothing, Nothing)
+    End Sub
+
+    Private Sub btnDrawTextOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDrawTextOk.Click
+        txtDrawText.Visible = False
+        btnDrawTextOk.Visible = False
+        ' Hiding the text box and button queues repaints of the picture box. Processing them
+        ' before drawing directly through Capture_G keeps them from painting over the new text.
+        Application.DoEvents()
+        If DrawTextFlag Then
+            Dim _RectTemp As Rectangle
+            ' Shrinks the selection by half the pen width on each side, so restoring from
+            ' DrawImageTemp leaves the outline intact. With pen 2, (100,50,300,200) becomes
+            ' (101,51,298,198).
+            _RectTemp = New Rectangle(CaptureDestRect.X + CInt(Capture_Pen.Width / 2), _
+                           CaptureDestRect.Y + CInt(Capture_Pen.Width / 2), _
+                           CInt(CaptureDestRect.Width - Capture_Pen.Width), _
+                           CInt(CaptureDestRect.Height - Capture_Pen.Width))
+            Capture_G.DrawImage(DrawImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
+            Draw_G.DrawImage(DrawImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
+            If txtDrawText.Text <> "" Then
+                Dim j As Byte
+                For j = 0 To txtDrawText.Lines.Length - 1
+                    Capture_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, New SolidBrush(txtDrawText.ForeColor), _
+                                   txtDrawText.Location.X, _
+                                   txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
+                    Draw_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, New SolidBrush(txtDrawText.ForeColor), _
+                                   txtDrawText.Location.X, _
+                                   txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
+                Next
+            End If
+        End If
+
+    End Sub
+
+    Private Sub PictureBoxImage_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxImage.MouseUp
+        If CaptureDoneFlag Then
+            ' Releasing the button ends a drawing stroke.
+            If DrawStartFlag Then
+                DrawStartFlag = False
+            End If
+        End If
+        ' The first release after a selection starts completes it, hides the zoom view and shows
+        ' the toolbar.
+        If CaptureStartFlag Then
+            CaptureDoneFlag = True
+            CaptureStartPosition = e.Location
+            CaptureStartFlag = False
+            picZoonView.Visible = False
+            lblZoonView.Visible = False
+            ' The toolbar goes below the release point if it and the color box fit above the
+            ' bottom of the primary working area; otherwise it goes above both. Its right edge is
+            ' aligned with the pointer. For a working height of 1040, a toolbar of 31 and a color
+            ' box of 88, the switch happens at y = 921.
+            If e.Location.Y < (Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - SelectToolBox.Height - SelectColorBox.Height) Then
+                SelectToolBox.Location = New Point(e.Location.X - SelectToolBox.Width, e.Location.Y + 2)
+            Else
+                SelectToolBox.Location = New Point(e.Location.X - SelectToolBox.Width, e.Location.Y - SelectToolBox.Height - SelectColorBox.Height)
+            End If
+            SelectToolBox.BoxBackColor = _ColorStyle
+            SelectToolBox.Visible = True
+            lblStartCaptureRemind.AutoSize = True
+        End If
+    End Sub
+
+#Region "截图窗体的选择标头的操作"
+    Private Sub SelectToolBox_e_btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnCancel_Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+    ''' <summary>
+    ''' Each tool button shows the color box under the toolbar and leaves exactly one Draw flag set.
+    ''' FontVisie is true only for text.
+    ''' </summary>
+    Private Sub SelectToolBox_e_btnDrawArrow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawArrow_Click
+        SelectColorBox.Location = New Point(SelectToolBox.Location.X, SelectToolBox.Location.Y + SelectToolBox.Height)
+        SelectColorBox.BoxBackColor = _ColorStyle
+        SelectColorBox.FontVisie = False
+        SelectColorBox.Visible = True
+        DrawLineFlag = False
+        DrawTextFlag = False
+        DrawEllipseFlag = False
+        DrawRectangularFlag = False
+        DrawArrowFlag = True
+    End Sub
+
+    Private Sub SelectToolBox_e_btnDrawEllipse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawEllipse_Click
+        SelectColorBox.Location = New Point(SelectToolBox.Location.X, SelectToolBox.Location.Y + SelectToolBox.Height)
+        SelectColorBox.BoxBackColor = _ColorStyle
+        SelectColorBox.FontVisie = False
+        SelectColorBox.Visible = True
+        DrawLineFlag = False
+        DrawTextFlag = False
+        DrawEllipseFlag = True
+        DrawRectangularFlag = False
+        DrawArrowFlag = False
+    End Sub
+
+    Private Sub SelectToolBox_e_btnDrawLine_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawLine_Click
+        SelectColorBox.Location = New Point(SelectToolBox.Location.X, SelectToolBox.Location.Y + SelectToolBox.Height)
+        SelectColorBox.BoxBackColor = _ColorStyle
+        SelectColorBox.FontVisie = False
+        SelectColorBox.Visible = True
+        DrawLineFlag = True
+        DrawTextFlag = False
+        DrawEllipseFlag = False
+        DrawRectangularFlag = False
+        DrawArrowFlag = False
+    End Sub
+
+    Private Sub SelectToolBox_e_btnDrawRectangular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawRectangular_Click
+        SelectColorBox.Location = New Point(SelectToolBox.Location.X, SelectToolBox.Location.Y + SelectToolBox.Height)
+        SelectColorBox.BoxBackColor = _ColorStyle
+        SelectColorBox.FontVisie = False
+        SelectColorBox.Visible = True
+        DrawLineFlag = False
+        DrawTextFlag = False
+        DrawEllipseFlag = False
+        DrawRectangularFlag = True
+        DrawArrowFlag = False
+    End Sub
+
+    Private Sub SelectToolBox_e_btnDrawText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawText_Click
+        SelectColorBox.Location = New Point(SelectToolBox.Location.X, SelectToolBox.Location.Y + SelectToolBox.Height)
+        SelectColorBox.BoxBackColor = _ColorStyle
+        SelectColorBox.FontVisie = True
+        SelectColorBox.Visible = True
+        DrawLineFlag = False
+        DrawTextFlag = True
+        DrawEllipseFlag = False
+        DrawRectangularFlag = False
+        DrawArrowFlag = False
+    End Sub
+
+    Private Sub SelectToolBox_e_btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnOK_Click
+        ' The output has the selection's size and is copied from PrimitiveImage, not from the
+        ' tinted copy. A selection of zero width or height makes the Bitmap constructor throw.
+        _Image = New Bitmap(CaptureDestRect.Width, CaptureDestRect.Height)
+        Dim _graphics As Graphics = Graphics.FromImage(_Image)
+        _graphics.DrawImage(PrimitiveImage, New Rectangle(0, 0, _Image.Width, _Image.Height), CaptureDestRect, GraphicsUnit.Pixel)
+        DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub SelectToolBox_e_btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnSave_Click
+        _Image = New Bitmap(CaptureDestRect.Width, CaptureDestRect.Height)
+        Dim _graphics As Graphics = Graphics.FromImage(_Image)
+        _graphics.DrawImage(PrimitiveImage, New Rectangle(0, 0, _Image.Width, _Image.Height), CaptureDestRect, GraphicsUnit.Pixel)
+        Dim _SaveFileDialog As New SaveFileDialog()
+        _SaveFileDialog.AddExtension = True
+        _SaveFileDialog.DefaultExt = ".jpg"
+        _SaveFileDialog.Title = "保存截图到..."
+        _SaveFileDialog.ValidateNames = True
+        _SaveFileDialog.Filter = "Jpeg 格式 (*.jpg)|*.jpg|BMP 格式 (*.bmp)|*.bmp|All Files (*.*) |*.* "
+        _SaveFileDialog.RestoreDirectory = False
+
+        ' Cancelling the dialog, declining the overwrite, or a failed delete or save leaves the
+        ' form open with _Image already set.
+        If _SaveFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Dim _FileName As String = _SaveFileDialog.FileName
+            If System.IO.File.Exists(_FileName) Then
+                If MsgBox("文件已存在,是覆盖已有文件?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
+                    Exit Sub
+                End If
+                Try
+                    System.IO.File.Delete(_FileName)
+                Catch ex As Exception
+                    MsgBox("保存失败,请确认你是否有当前目录的读写权限")
+                    Exit Sub
+                End Try
+            End If
+            Try
+                _Image.Save(_FileName)
+            Catch ex As Exception
+                MsgBox("保存失败,请确认你是否有当前目录的读写权限")
+                Exit Sub
+            End Try
+            DialogResult = DialogResult.OK
+            Me.Close()
+        End If
+    End Sub
+#End Region
+
+End Class
+End Namespace

@@ -8,8 +8,6 @@ namespace CaptureScreen
 {
 	public partial class EffectsSettings : System.Windows.Forms.Form
 	{
-        public static string strFileName;
-
         /// <summary>
         /// Every matrix, factor and offset box must carry an empty error text, meaning its
         /// Validated handler accepted it, before any value is copied into MainForm. If one box

@@ -422,20 +422,5 @@ namespace CaptureScreen
 		{
 			MainForm.tab_index = tabControl1.SelectedIndex;
 		}
-		
-		/// <summary>
-		/// Clean up any resources being used.
-		/// </summary>
-		protected override void Dispose(bool disposing)
-		{
-			// Contained components are released only on an explicit Dispose, not from a finalizer.
-			// components stays null when the form holds none.
-			if (disposing) {
-				if (components != null) {
-					components.Dispose();
-				}
-			}
-			base.Dispose(disposing);
-		}
 	}
 }

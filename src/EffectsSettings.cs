@@ -6,12 +6,6 @@ namespace CaptureScreen
 {
 	public partial class EffectsSettings : System.Windows.Forms.Form
 	{
-		/// <summary>
-		/// An IContainer disposes every component added to it when it is itself disposed. This
-		/// covers non-control components such as the ToolTip and ErrorProvider below, which are not
-		/// children of the form.
-		/// </summary>
-		private System.ComponentModel.IContainer components;
           /// <summary>
           /// Only the selected TabPage is shown, but controls on hidden pages keep their values.
           /// Switching tabs does not reset any setting entered on another page.

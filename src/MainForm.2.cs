@@ -246,13 +246,13 @@ namespace CaptureScreen
 		    
 			menu_selection.Enabled = true;	
 			
-			this.temp_Text = this.string_Text;
+			temp_Text = string_Text;
 			if (menu_Show_Size.Checked) 
 			{
-				this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				temp_Text = this.string_Text;
+				this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				temp_Text = string_Text;
 			} 
-			else this.Text = this.string_Text;
+			else this.Text = string_Text;
 			
 			menu_Size1.Enabled = false;
 		    menu_Size2.Enabled = false;
@@ -321,13 +321,13 @@ namespace CaptureScreen
            	select_rect = new Rectangle(0,0,0,0);
 	        select_point = new Point(0,0);	           	
            	
-			this.temp_Text = this.string_Text;
+			temp_Text = string_Text;
 			if (menu_Show_Size.Checked) 
 			{
-				this.Text = picScreen.Width.ToString() + " x " + picScreen.Height.ToString() + " - " + this.string_Text;
+				this.Text = picScreen.Width.ToString() + " x " + picScreen.Height.ToString() + " - " + string_Text;
 				
 			} 
-			else this.Text = this.string_Text;
+			else this.Text = string_Text;
 
 			// The size presets are available only while the window is empty.
 			menu_Size1.Enabled = true;
@@ -364,8 +364,8 @@ namespace CaptureScreen
                 // restored from topMost.
                 this.TopMost = false;
 		        MessageBox.Show(ex.Message, this.Text);
-                this.TopMost = this.topMost;
-				menu_Top.Checked = this.topMost;  
+                this.TopMost = topMost;
+				menu_Top.Checked = topMost;  
             	return;  	                
             }
 	                
@@ -405,14 +405,14 @@ namespace CaptureScreen
 	      	} catch (Exception ex) {
                 this.TopMost = false;
 		        MessageBox.Show(ex.Message, this.Text);
-                this.TopMost = this.topMost;
-				menu_Top.Checked = this.topMost;  
+                this.TopMost = topMost;
+				menu_Top.Checked = topMost;  
             	return;  	                
             }	
 							
 			// After a successful save the title shows the saved file's name.
-			this.Text = Path.GetFileName(save_strFileName) + " - " + this.string_Text;
-			this.temp_Text = this.Text;
+			this.Text = Path.GetFileName(save_strFileName) + " - " + string_Text;
+			temp_Text = this.Text;
 			menu_Show_Size.Checked=false;
 			}
 		}
@@ -513,13 +513,13 @@ namespace CaptureScreen
 			select_rect = new Rectangle(0,0,0,0);
 	        select_point = new Point(0,0);				
 			
-			this.temp_Text = this.string_Text;
+			temp_Text = string_Text;
 			if (menu_Show_Size.Checked) 
 			{
-				this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
+				this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
 				
 			} 
-			else this.Text = this.string_Text;
+			else this.Text = string_Text;
 			
 			menu_Size1.Enabled = false;
 		    menu_Size2.Enabled = false;
@@ -556,10 +556,10 @@ namespace CaptureScreen
 			if (menu_Show_Size.Checked)
 				{
 					if (picScreen.Width != 0 && picScreen.Height != 0) 
-					this.Text = picScreen.Width.ToString() + " x " + picScreen.Height.ToString() + " - " + this.string_Text;
+					this.Text = picScreen.Width.ToString() + " x " + picScreen.Height.ToString() + " - " + string_Text;
 			
 				}
-				else this.Text = this.string_Text;
+				else this.Text = string_Text;
 		}
 		
 		void menu_Transparent_Click(object sender, System.EventArgs e)
@@ -595,7 +595,7 @@ namespace CaptureScreen
   			thumb.ShowDialog();
   			
   			if (ok == true){
-  				this.Text = this.string_Text;
+  				this.Text = string_Text;
   				menu_Show_Size.Checked=false;
   			}
   			
@@ -608,9 +608,9 @@ namespace CaptureScreen
 		{
 		 try {
 		 		if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 
 				bp_undo = null;
   				col_undo.Clear();
@@ -701,9 +701,9 @@ namespace CaptureScreen
 				picScreen.Image = (Image)bp;
 				
 				if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 			}
 			
 			} catch { }  		
@@ -769,9 +769,9 @@ namespace CaptureScreen
 				picScreen.Image = (Image)bp;
 				
 				if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 			}
 			} catch { }  	
 		}		
@@ -783,9 +783,9 @@ namespace CaptureScreen
 				int count = col_undo.Count;
 				if (count != 0) {				
 					if (menu_Show_Size.Checked) {
-					  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-					  	temp_Text = this.string_Text;
-					} else this.Text = this.string_Text;
+					  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+					  	temp_Text = string_Text;
+					} else this.Text = string_Text;
 						 					  
 	 				// Undo moves the shown image onto the redo list and shows the last undo entry.
 	 				// Both lists act as stacks whose top is the last element.
@@ -803,9 +803,9 @@ namespace CaptureScreen
 				int count = col_redo.Count;
 				if (count != 0) {						
 					if (menu_Show_Size.Checked) {
-					  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-					  	temp_Text = this.string_Text;
-					} else this.Text = this.string_Text;
+					  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+					  	temp_Text = string_Text;
+					} else this.Text = string_Text;
 					   						  						
    					// Mirror of undo: the shown image goes back onto the undo list before the last
    					// redo entry is shown.
@@ -878,9 +878,9 @@ namespace CaptureScreen
 				picScreen.Image = (Image)bp;
 				
 				if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 			}
 			} catch { }  		
 		}	
@@ -944,9 +944,9 @@ namespace CaptureScreen
 				picScreen.Image = (Image)bp;
 				
 				if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 			}
 			} catch { }  		
 		}	
@@ -1018,9 +1018,9 @@ namespace CaptureScreen
 				picScreen.Image = (Image)bp;
 				
 				if (menu_Show_Size.Checked) {
-				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + this.string_Text;
-				  	temp_Text = this.string_Text;
-				} else this.Text = this.string_Text;
+				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
+				  	temp_Text = string_Text;
+				} else this.Text = string_Text;
 			}
 			
 			} catch { }  		

@@ -1,6 +1,5 @@
 #region Using Directives
 
-using CaptureScreen.Properties;
 
 using System;
 using System.Drawing;
@@ -1200,9 +1199,10 @@ namespace CaptureScreen {
         			}
    				}						
 
-	        	// The help page is expected in the application folder as CS_Help.html.
+	        	// The help page is expected in the application folder as CS_Help.html. The path is
+	        	// quoted, so that a folder name with spaces (or Mono's argument parsing) keeps it whole.
 	        	string path = Application.StartupPath;
-	        	System.Diagnostics.Process.Start("iexplore.exe", path+"\\CS_Help.html");
+	        	System.Diagnostics.Process.Start("iexplore.exe", "\"" + path + "\\CS_Help.html\"");
 	        	
 	        }catch{
 				// TopMost is lowered so the error box is not hidden behind this window, then

@@ -6,7 +6,6 @@ using System.IO;
 using System.Runtime.InteropServices;
 using System.Drawing.Printing;
 using System.Drawing.Imaging;
-using vbAcceleratorGrabLib;
 
 namespace CaptureScreen
 {

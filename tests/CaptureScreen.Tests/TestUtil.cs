@@ -86,21 +86,22 @@ namespace CaptureScreen.Tests
 		}
 
 		/// <summary>
-		/// Arms a timer that runs act on the first open form of type T, from inside the modal loop
-		/// of the ShowDialog that the next call starts.
+		/// Arms a timer that runs act on the first open form of type T other than MainForm, from
+		/// inside the modal loop of the ShowDialog that the next call starts.
 		/// </summary>
 		public static void OnDialog<T>(Action<T> act) where T : Form
 		{
 			Timer timer = new Timer();
 			timer.Interval = 50;
 			timer.Tick += delegate {
-				foreach (Form f in Application.OpenForms) {
-					if (f is T && f.Visible) {
-						timer.Stop();
-						timer.Dispose();
-						act((T)f);
-						return;
-					}
+				T found = null;
+				foreach (Form f in Application.OpenForms)
+					if (f is T && f.Visible && !(f is MainForm) && found == null)
+						found = (T)f;
+				if (found != null) {
+					timer.Stop();
+					timer.Dispose();
+					act(found);
 				}
 			};
 			timer.Start();

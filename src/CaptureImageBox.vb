@@ -210,6 +210,124 @@ Partial Public Class CaptureImageBox
 
     End Sub
 
+    ''' <summary>
+    ''' Presses count once the first timer tick has tinted the picture and created Capture_G. A left
+    ''' press before the selection is done starts it at the press point. Once it is done and a tool
+    ''' is chosen, a press inside the selection starts a stroke: DrawImageTemp keeps the picture as
+    ''' it is before the press, for MouseMove to draw over and for Redo to take back. The text tool
+    ''' instead places the text box, in the pen's colour, and its OK button at the press point.
+    ''' </summary>
+    Private Sub PictureBoxImage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> Windows.Forms.MouseButtons.Left Or Capture_G Is Nothing Then
+            Exit Sub
+        End If
+        If Not CaptureDoneFlag Then
+            CaptureStartFlag = True
+            CaptureStartPosition = e.Location
+            CaptureDestRect = New Rectangle(e.Location, New Size)
+            lblStartCaptureRemind.Visible = False
+            Exit Sub
+        End If
+        If Not (DrawLineFlag Or DrawRectangularFlag Or DrawEllipseFlag Or DrawArrowFlag Or DrawTextFlag) _
+           Or Not CaptureDestRect.Contains(e.Location) Then
+            Exit Sub
+        End If
+        If Draw_G Is Nothing Then
+            ' Strokes go into PrimitiveImage, which Paint shows in the selection and OK and Save copy
+            ' out. Both Graphics are clipped to the selection inside its outline.
+            Draw_G = Graphics.FromImage(PrimitiveImage)
+            Draw_G.SetClip(DrawArea())
+            Capture_G.SetClip(DrawArea())
+        Else
+            DrawImageTemp.Dispose()
+        End If
+        DrawImageTemp = New Bitmap(PrimitiveImage)
+        If DrawTextFlag Then
+            If Not txtDrawText.Visible Then
+                txtDrawText.Text = ""
+            End If
+            txtDrawText.Location = e.Location
+            btnDrawTextOk.Location = New Point(e.X, e.Y + txtDrawText.Height)
+            txtDrawText.ForeColor = Capture_Pen.Color
+            txtDrawText.Visible = True
+            btnDrawTextOk.Visible = True
+            txtDrawText.Focus()
+        Else
+            DrawStartFlag = True
+            DrawStartPosition = e.Location
+            DrawLastPosition = e.Location
+            DrawLastDestRect = New Rectangle(e.Location, New Size)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' While the selection is dragged it runs from the press point to the pointer: the last one is
+    ''' put back to the tinted picture, the new one shows the untinted original and its outline. The
+    ''' zoom view beside the pointer, on the side away from the selection, shows the pixels around
+    ''' the pointer four times larger and its label the selection's size. While a stroke is drawn,
+    ''' the last shape's area is put back from DrawImageTemp and the shape drawn again to the pointer.
+    ''' </summary>
+    Private Sub PictureBoxImage_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If CaptureStartFlag Then
+            CaptureDestRect = New Rectangle(Math.Min(CaptureStartPosition.X, e.X), Math.Min(CaptureStartPosition.Y, e.Y), _
+                                            Math.Abs(e.X - CaptureStartPosition.X), Math.Abs(e.Y - CaptureStartPosition.Y))
+            Dim _Zoom As New Bitmap(picZoonView.Width \ 4, picZoonView.Height \ 4)
+            Dim _graphics As Graphics = Graphics.FromImage(_Zoom)
+            _graphics.DrawImage(PrimitiveImage, New Rectangle(New Point, _Zoom.Size), _
+                                New Rectangle(e.X - _Zoom.Width \ 2, e.Y - _Zoom.Height \ 2, _Zoom.Width, _Zoom.Height), GraphicsUnit.Pixel)
+            _graphics.Dispose()
+            If picZoonView.Image IsNot Nothing Then
+                picZoonView.Image.Dispose()
+            End If
+            picZoonView.Image = _Zoom
+            picZoonView.Location = New Point(If(e.X < CaptureStartPosition.X, e.X - 16 - picZoonView.Width, e.X + 16), _
+                                             If(e.Y < CaptureStartPosition.Y, e.Y - 16 - picZoonView.Height, e.Y + 16))
+            lblZoonView.Location = New Point(picZoonView.Location.X + 2, picZoonView.Location.Y + 2)
+            lblZoonView.Text = CaptureDestRect.Width & "x" & CaptureDestRect.Height
+            picZoonView.Visible = True
+            lblZoonView.Visible = True
+            Dim _RectTemp As Rectangle = Rectangle.Inflate(CaptureLastDestRect, CInt(Capture_Pen.Width), CInt(Capture_Pen.Width))
+            _RectTemp.Intersect(New Rectangle(New Point, CaptureImageTemp.Size))
+            Capture_G.DrawImage(CaptureImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
+            Capture_G.DrawImage(PrimitiveImage, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
+            Capture_G.DrawRectangle(Capture_Pen, CaptureDestRect)
+            CaptureLastDestRect = CaptureDestRect
+        ElseIf DrawStartFlag Then
+            ' The margin covers the pen and the arrow head around the last shape's bounds.
+            Dim _RectTemp As Rectangle = Rectangle.Inflate(DrawLastDestRect, CInt(Capture_Pen.Width * 5), CInt(Capture_Pen.Width * 5))
+            _RectTemp.Intersect(DrawArea())
+            Capture_G.DrawImage(DrawImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
+            Draw_G.DrawImage(DrawImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
+            DrawLastPosition = e.Location
+            DrawDestRect = New Rectangle(Math.Min(DrawStartPosition.X, e.X), Math.Min(DrawStartPosition.Y, e.Y), _
+                                         Math.Abs(e.X - DrawStartPosition.X), Math.Abs(e.Y - DrawStartPosition.Y))
+            Dim _Pen As Pen = CType(Capture_Pen.Clone(), Pen)
+            _Pen.CustomEndCap = New Drawing2D.AdjustableArrowCap(4, 4)
+            For Each _G As Graphics In New Graphics() {Capture_G, Draw_G}
+                If DrawLineFlag Then
+                    _G.DrawLine(Capture_Pen, DrawStartPosition, DrawLastPosition)
+                ElseIf DrawRectangularFlag Then
+                    _G.DrawRectangle(Capture_Pen, DrawDestRect)
+                ElseIf DrawEllipseFlag Then
+                    _G.DrawEllipse(Capture_Pen, DrawDestRect)
+                ElseIf DrawArrowFlag Then
+                    _G.DrawLine(_Pen, DrawStartPosition, DrawLastPosition)
+                End If
+            Next
+            _Pen.Dispose()
+            DrawLastDestRect = DrawDestRect
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The selection less half the pen width on each side, as btnDrawTextOk_Click computes it, so
+    ''' that drawing and restoring inside it leave the outline intact.
+    ''' </summary>
+    Private Function DrawArea() As Rectangle
+        Return New Rectangle(CaptureDestRect.X + CInt(Capture_Pen.Width / 2), CaptureDestRect.Y + CInt(Capture_Pen.Width / 2), _
+                             CInt(CaptureDestRect.Width - Capture_Pen.Width), CInt(CaptureDestRect.Height - Capture_Pen.Width))
+    End Function
+
     Private Sub PictureBoxImage_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxImage.MouseUp
         If CaptureDoneFlag Then
             ' Releasing the button ends a drawing stroke.
@@ -225,6 +343,9 @@ Partial Public Class CaptureImageBox
             CaptureStartFlag = False
             picZoonView.Visible = False
             lblZoonView.Visible = False
+            ' The zoom view moving away during the drag may have repainted parts of the selection
+            ' tinted; Paint now redraws the whole selection and its outline.
+            PictureBoxImage.Invalidate(Rectangle.Inflate(CaptureDestRect, CInt(Capture_Pen.Width), CInt(Capture_Pen.Width)))
             ' The toolbar goes below the release point if it and the color box fit above the
             ' bottom of the primary working area; otherwise it goes above both. Its right edge is
             ' aligned with the pointer. For a working height of 1040, a toolbar of 31 and a color
@@ -307,6 +428,19 @@ Partial Public Class CaptureImageBox
         DrawEllipseFlag = False
         DrawRectangularFlag = False
         DrawArrowFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' Takes back the last stroke or text: the selection is put back from DrawImageTemp, the picture
+    ''' as it was before the last drawing press, on screen and in PrimitiveImage. Before any drawing
+    ''' press there is nothing to take back.
+    ''' </summary>
+    Private Sub SelectToolBox_e_btnDrawRedo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnDrawRedo_Click
+        If DrawImageTemp Is Nothing Then
+            Exit Sub
+        End If
+        Capture_G.DrawImage(DrawImageTemp, DrawArea(), DrawArea(), GraphicsUnit.Pixel)
+        Draw_G.DrawImage(DrawImageTemp, DrawArea(), DrawArea(), GraphicsUnit.Pixel)
     End Sub
 
     Private Sub SelectToolBox_e_btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnOK_Click

@@ -5,7 +5,7 @@ Public Class frmInhertirs
     ''' Corner diameter shared by the outer body outline in SetInitialFormShape and the border arcs
     ''' in Paint, so keep both uses in step.
     ''' </summary>
-    Private Arc As Integer
+    Private Arc As Integer = 15
 
     ''' <summary>
     ''' Set from picTitleImage.Height in Load, so it is 0 until then. As a Byte it holds at most

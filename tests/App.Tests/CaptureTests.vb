@@ -1,0 +1,93 @@
+Public Class CaptureTests
+    <Theory>
+    <InlineData(40, 30, 140, 90)>
+    <InlineData(140, 90, 40, 30)>
+    Sub DragAndOkGiveTheSelection(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, x1, y1, x2, y2)
+        Click(Member(form, "SelectToolBox"), "btnOK")
+        Assert.Equal(DialogResult.OK, form.DialogResult)
+        Assert.Equal(New Size(100, 60), form.Image.Size)
+        Dim source As Bitmap = Pattern(400, 300)
+        For x As Integer = 0 To 99
+            For y As Integer = 0 To 59
+                Assert.Equal(source.GetPixel(40 + x, 30 + y), form.Image.GetPixel(x, y))
+            Next
+        Next
+        form.Dispose()
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Sub RightClickOrCancelGiveNoImage(ByVal rightClick As Boolean)
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 40, 30, 140, 90)
+        If rightClick Then
+            Mouse(Picture(form), "Click", 80, 50, MouseButtons.Right)
+        Else
+            Click(Member(form, "SelectToolBox"), "btnCancel")
+        End If
+        Assert.Equal(DialogResult.Cancel, form.DialogResult)
+        Assert.Null(form.Image)
+        Assert.True(form.IsDisposed)
+    End Sub
+
+    ''' <summary>The selection (30,20)-(230,170) as the picture box paints it.</summary>
+    Function Shown(ByVal form As CaptureImageBox) As Bitmap
+        Dim pic As PictureBox = Picture(form)
+        Dim shot As New Bitmap(pic.Width, pic.Height)
+        pic.DrawToBitmap(shot, New Rectangle(New Point, shot.Size))
+        Return shot
+    End Function
+
+    <Fact>
+    Sub LineShowsOnTheSelectionAndRedoTakesItBack()
+        Dim form As CaptureImageBox = NewCapture()
+        Dim source As Bitmap = Pattern(400, 300)
+        Drag(form, 30, 20, 230, 170)
+        Dim tools As Object = Member(form, "SelectToolBox")
+        Click(tools, "btnDrawLine")
+        Dim pic As PictureBox = Picture(form)
+        Mouse(pic, "Down", 50, 100)
+        Mouse(pic, "Move", 120, 100)
+        Mouse(pic, "Move", 200, 100)
+        Mouse(pic, "Up", 200, 100)
+        ' The pen's colour (180, 0, 0, 200) over the picture.
+        Dim drawn As Color = Shown(form).GetPixel(120, 100)
+        Assert.True(drawn.B > 150 And drawn.R < 60, drawn.ToString())
+        Assert.Equal(source.GetPixel(120, 110), Shown(form).GetPixel(120, 110))
+        Click(tools, "btnDrawRedo")
+        Assert.Equal(source.GetPixel(120, 100), Shown(form).GetPixel(120, 100))
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Sub TextToolPlacesTheTextBoxAtThePressAndDrawsTheText()
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 30, 20, 230, 170)
+        Dim tools As Object = Member(form, "SelectToolBox")
+        Dim colors As Control = CType(Member(form, "SelectColorBox"), Control)
+        Click(tools, "btnDrawLine")
+        Dim narrow As Integer = colors.Width
+        Click(tools, "btnDrawText")
+        Assert.True(colors.Visible And colors.Width > narrow)
+        Mouse(Picture(form), "Down", 60, 50)
+        Dim text As TextBox = CType(Member(form, "txtDrawText"), TextBox)
+        Assert.True(text.Visible)
+        Assert.Equal(New Point(60, 50), text.Location)
+        text.Text = "WWW"
+        CType(Member(form, "btnDrawTextOk"), Button).PerformClick()
+        Pump()
+        Dim before As Bitmap = Pattern(400, 300), after As Bitmap = CType(Member(form, "PrimitiveImage"), Bitmap)
+        Dim changed As Integer = 0
+        For x As Integer = 60 To 100
+            For y As Integer = 50 To 70
+                If before.GetPixel(x, y) <> after.GetPixel(x, y) Then changed += 1
+            Next
+        Next
+        Assert.True(changed > 20, changed.ToString())
+        Assert.False(text.Visible)
+        form.Dispose()
+    End Sub
+End Class

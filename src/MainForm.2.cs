@@ -212,9 +212,8 @@ namespace CaptureScreen
 			toolTip1.SetToolTip(picScreen,"");
             w = picScreen.Width; h = picScreen.Height;
 			if (FormBorderStyle == FormBorderStyle.Sizable) {
-				// With a sizable border the capture origin is shifted by the border sizes so that
-				// it starts where the picture box sits on screen.
-				x= Location.X+border_w; y= Location.Y+border_h;
+				// With a sizable border the capture starts where the picture box sits on screen.
+				x= picScreen.PointToScreen(Point.Empty).X; y= picScreen.PointToScreen(Point.Empty).Y;
 			} else if (FormBorderStyle == FormBorderStyle.None) {
 				x= this.Location.X; y= Location.Y;
 			}

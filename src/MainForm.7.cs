@@ -180,13 +180,12 @@ namespace CaptureScreen
                 h = picScreen.Height;
             }
 
-            // With a sizable frame, the border_w/border_h offsets move the grab origin past the
-            // frame and title bar onto the area the picture box covers. Any other border style
-            // keeps the previous x and y.
+            // With a sizable frame, the grab origin is where the picture box sits on screen. Any
+            // other border style keeps the previous x and y.
             if (this.FormBorderStyle == FormBorderStyle.Sizable)
             {
-                x = Location.X + border_w;
-                y = Location.Y + border_h;
+                x = picScreen.PointToScreen(Point.Empty).X;
+                y = picScreen.PointToScreen(Point.Empty).Y;
             }
 
             else if (this.FormBorderStyle == FormBorderStyle.None)
@@ -690,8 +689,8 @@ namespace CaptureScreen
 
             if (this.FormBorderStyle == FormBorderStyle.Sizable)
             {
-                x = Location.X + border_w;
-                y = Location.Y + border_h;
+                x = picScreen.PointToScreen(Point.Empty).X;
+                y = picScreen.PointToScreen(Point.Empty).Y;
             }
 
             else if (this.FormBorderStyle == FormBorderStyle.None)
@@ -768,8 +767,8 @@ namespace CaptureScreen
 
             if (this.FormBorderStyle == FormBorderStyle.Sizable)
             {
-                x = Location.X + border_w;
-                y = Location.Y + border_h;
+                x = picScreen.PointToScreen(Point.Empty).X;
+                y = picScreen.PointToScreen(Point.Empty).Y;
             }
 
             else if (this.FormBorderStyle == FormBorderStyle.None)

@@ -836,11 +836,11 @@ namespace CaptureScreen {
 			int y;
 			
 			try {
-				// Screen position minus the form's location, minus the borders outside no-border
-				// mode, gives the pixel position in the picture.
+				// The pixel position in the picture: outside no-border mode the picture maps the
+				// screen position itself, in no-border mode it is the position less the form's.
 				if (!menu_No_Border_Mode.Checked){
-					x = System.Windows.Forms.Control.MousePosition.X - Location.X - border_w;
-					y = System.Windows.Forms.Control.MousePosition.Y - Location.Y - border_h;
+					x = picScreen.PointToClient(System.Windows.Forms.Control.MousePosition).X;
+					y = picScreen.PointToClient(System.Windows.Forms.Control.MousePosition).Y;
 				} else {
 					x = System.Windows.Forms.Control.MousePosition.X - Location.X;
 					y = System.Windows.Forms.Control.MousePosition.Y - Location.Y;				

@@ -767,11 +767,10 @@ namespace CaptureScreen
 				// size is not seen.
 				Visible = false;
 				SuspendLayout();
+				// Moving the form to where the picture sits on screen keeps the image in place when
+				// the frame disappears; leaving this mode moves it back by the frame's offset.
+				Location = picScreen.PointToScreen(Point.Empty);
 				FormBorderStyle = FormBorderStyle.None;
-				// Moving by the border size keeps the image where it was on screen when the frame
-				// disappears; leaving this mode moves it back.
-				Left += border_w;
-				Top += border_h;
 
 				if (menu_Transparent.Checked)
 					picScreen.BackColor = Color.Transparent;
@@ -813,8 +812,8 @@ namespace CaptureScreen
 				Visible = false;
 				SuspendLayout();
 				FormBorderStyle = FormBorderStyle.Sizable;
-				Left -= border_w;
-				Top -= border_h;
+				Left -= picScreen.PointToScreen(Point.Empty).X - Left;
+				Top -= picScreen.PointToScreen(Point.Empty).Y - Top;
 
 				if (menu_Transparent.Checked)
 					picScreen.BackColor = Color.Transparent;

@@ -255,12 +255,13 @@ namespace CaptureScreen
 			{
 				try
 				{
-					// The previous image is disposed before it is replaced. The file stays locked
-					// while i refers to an image loaded by FromFile.
-					if (i != null) i.Dispose();
+					// The previous image is disposed once the new one has loaded, so a failed open
+					// keeps it. The file stays locked while i refers to an image loaded by FromFile.
+					Image old = i;
 					int mh = SystemInformation.PrimaryMonitorSize.Height;
 					int mw = SystemInformation.PrimaryMonitorSize.Width;
 					i = Image.FromFile(openFileDialog1.FileName);
+					if (old != null) old.Dispose();
 					bmp = (Bitmap)i;
 					if (i != null)
 					{
@@ -343,15 +344,15 @@ namespace CaptureScreen
 				{
 					// For an unreadable format, Image.FromFile throws OutOfMemoryException, which
 					// is why it maps to this message.
-					MessageBox.Show("The file does not have a valid image format: " + selectedFile, "CaptureScreen");
+					MessageBox.Show("The file does not have a valid image format: " + openFileDialog1.FileName, "CaptureScreen");
 				}
 				catch (FileNotFoundException)
 				{
-					MessageBox.Show("The specified file does not exist: " + selectedFile, "CaptureScreen");
+					MessageBox.Show("The specified file does not exist: " + openFileDialog1.FileName, "CaptureScreen");
 				}
 				catch (Exception ex)
 				{
-					MessageBox.Show("Cannot open the file: " + selectedFile + "\r\n\r\n" + ex.Message, "CaptureScreen");
+					MessageBox.Show("Cannot open the file: " + openFileDialog1.FileName + "\r\n\r\n" + ex.Message, "CaptureScreen");
 				}
 			}
 		}

@@ -90,6 +90,7 @@ namespace CaptureScreen
 			{
 				MainForm.ratio1 = 1;
 			}
+			ratio1 = MainForm.ratio1;
 			textBox_Ratio1.Text = MainForm.ratio1.ToString();
 			textBox_Ratio2.Text = MainForm.ratio2.ToString();
 			checkBox_Free.Checked = MainForm.free;

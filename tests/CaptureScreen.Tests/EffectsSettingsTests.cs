@@ -265,13 +265,13 @@ namespace CaptureScreen.Tests
 					Type(es, "matrix" + Matrix[i] + "_CE", v[i]);
 				Type(es, "convFactor_CE", v[9]);
 				Type(es, "convOffset_CE", v[10]);
-				Fx.FileDialog(file, "Save");
+				FileDlg.Answer(file);
 				Press(es, "Save_CE");
 				Assert.Equal("3    -7    0\r\n12    -100    100\r\n5    6    -1\r\n\r\n9\r\n-255", File.ReadAllText(file));
 				Ui.Find<ComboBox>(es, "comboBox_predef_effects").SelectedItem = "Sharpening 3";
 				Ui.Pump();
 				Assert.Equal(9, MainForm.matrixPixel_CE);
-				Fx.FileDialog(file, "Open");
+				FileDlg.Answer(file);
 				Press(es, "Load_CE");
 				for (int i = 0; i < 9; i++) {
 					Assert.Equal(v[i], Ui.Find<TextBox>(es, "textBox_matrix" + Matrix[i] + "_CE").Text);

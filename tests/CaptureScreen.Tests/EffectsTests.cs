@@ -171,19 +171,6 @@ namespace CaptureScreen.Tests
 			throw new InvalidOperationException("no button " + text);
 		}
 
-		/// <summary>Answers Mono's file dialog: path typed as the file name, then button pressed.</summary>
-		public static void FileDialog(string path, string button)
-		{
-			OnModal(d => {
-				ComboBox name = null;   // "File name:" is the upper of the two plain combo boxes
-				foreach (Control c in d.Controls)
-					if (c.GetType() == typeof(ComboBox) && (name == null || c.Top < name.Top))
-						name = (ComboBox)c;
-				name.Text = path;
-				Press(d, button);
-			});
-		}
-
 		static bool Listed(Control fileView)
 		{
 			object vfs = Ui.Get<object>(fileView, "vfs");
@@ -531,7 +518,7 @@ namespace CaptureScreen.Tests
 			MainForm f = Fx.Open();
 			try {
 				Run(f, "Selective_Transparent");
-				Fx.FileDialog(fillFile, "Open");
+				FileDlg.Answer(fillFile);
 				Fx.DoubleClickPixel(f, 5, 0);
 				Color u = Fx.P(5, 0);
 				Func<Color, bool> near = c => {

@@ -374,11 +374,6 @@ namespace CaptureScreen
 				
 				save_strFileName = saveFileDialog1.FileName;
 				
-				// Saving over the file that was opened needs the loaded image disposed first,
-				// because it still holds that file open, unless it is the picture being saved.
-				if (save_strFileName == open_strFileName && i != null && i != picScreen.Image) {
-					i.Dispose();
-				}	
 				Bitmap currbitmap = (Bitmap) picScreen.Image;
 				string str_extension = System.IO.Path.GetExtension(saveFileDialog1.FileName);
 				

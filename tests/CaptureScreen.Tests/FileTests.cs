@@ -68,7 +68,7 @@ namespace CaptureScreen.Tests
 
 		/// <summary>
 		/// Closes the form and deletes the test's files, so that no later file dialog opens on
-		/// a folder of images (whose thumbnails slow it and risk the deadlock above).
+		/// a folder of images (whose thumbnails slow it and are what Answer has to stop).
 		/// </summary>
 		public static void Close(MainForm form)
 		{
@@ -118,7 +118,6 @@ namespace CaptureScreen.Tests
 			}
 			return path;
 		}
-
 
 		public static int Argb(Image image, int x, int y)
 		{

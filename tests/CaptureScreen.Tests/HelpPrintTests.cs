@@ -25,6 +25,7 @@ namespace CaptureScreen.Tests
 				string page = Path.Combine(Application.StartupPath, "CS_Help.html");
 				Assert.True(File.Exists(page));
 				Assert.Equal("iexplore: " + page + " - CaptureScreen Help", File.ReadAllText(log).Trim());
+				Ui.WaitFor(() => Process.GetProcessesByName("xmessage").Length > 0);
 			} finally {
 				foreach (Process p in Process.GetProcessesByName("xmessage"))
 					p.Kill();

@@ -36,8 +36,9 @@ namespace CaptureScreen
                     int h_desk = SystemInformation.PrimaryMonitorSize.Height;
                     int w_desk = SystemInformation.PrimaryMonitorSize.Width;   
                     
-					// Image.FromFile keeps the file open until the image is disposed.
-					i = System.Drawing.Image.FromFile(selectedFile);
+					// Image.FromFile keeps the file open until the image is disposed. The picture is
+					// kept as a 32 bpp copy, which libgdiplus paints whatever the file's depth.
+					using (Image loaded = System.Drawing.Image.FromFile(selectedFile)) i = new Bitmap(loaded);
                     bmp = (Bitmap)i;
                     
 					if (i != null)
@@ -375,7 +376,7 @@ namespace CaptureScreen
 				save_strFileName = saveFileDialog1.FileName;
 				
 				Bitmap currbitmap = (Bitmap) picScreen.Image;
-				string str_extension = System.IO.Path.GetExtension(saveFileDialog1.FileName);
+				string str_extension = System.IO.Path.GetExtension(saveFileDialog1.FileName).ToLower();
 				
 				// Save as Bmp format	
 				if (str_extension == ".bmp") currbitmap.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp);
@@ -947,8 +948,9 @@ namespace CaptureScreen
 		void menu_Copy_Click(object sender, System.EventArgs e)
 		{
         	try {
-					// The clipboard gets the picture as currently shown, including effects.
-					Clipboard.SetImage(picScreen.Image);
+					// The clipboard gets a copy of the picture as currently shown, including effects,
+					// which stays when the shown picture is replaced and disposed.
+					Clipboard.SetImage(new Bitmap(picScreen.Image));
 				} catch { }
   
 		}

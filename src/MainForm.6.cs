@@ -256,11 +256,12 @@ namespace CaptureScreen
 				try
 				{
 					// The previous image is disposed once the new one has loaded, so a failed open
-					// keeps it. The file stays locked while i refers to an image loaded by FromFile.
+					// keeps it. The file is read into a 32 bpp copy (libgdiplus paints that whatever
+					// the file's depth) and is not kept open.
 					Image old = i;
 					int mh = SystemInformation.PrimaryMonitorSize.Height;
 					int mw = SystemInformation.PrimaryMonitorSize.Width;
-					i = Image.FromFile(openFileDialog1.FileName);
+					using (Image loaded = Image.FromFile(openFileDialog1.FileName)) i = new Bitmap(loaded);
 					if (old != null) old.Dispose();
 					bmp = (Bitmap)i;
 					if (i != null)
@@ -368,10 +369,9 @@ namespace CaptureScreen
 				openFileDialog1.Title = "Open an Image File (" + wh + ") To Mix";
 				if (openFileDialog1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
 				{
-					// The pre-blend image is stored on col_undo before the file is checked, so a
-					// size or depth rejection still leaves an undo entry.
+					// The pre-blend image goes on col_undo only once the file has passed the size
+					// and depth checks, so a rejection leaves no undo entry.
 					bp_undo = new Bitmap(picScreen.Image, picScreen.Image.Size);
-					col_undo.Add(bp_undo);
 					bp = new Bitmap(picScreen.Image, picScreen.Image.Size);
 					bp2 = (Bitmap)Bitmap.FromFile(openFileDialog1.FileName);
 					if (bp2.Size != picScreen.Image.Size)
@@ -384,6 +384,7 @@ namespace CaptureScreen
 						MessageBox.Show("Invalid Color Depth.\r\nRequired Color Depth: 24 or 32 bits per pixel.", "CaptureScreen");
 						return;
 					}
+					col_undo.Add(bp_undo);
 					Rectangle rect = new Rectangle(0, 0, bp.Width, bp.Height);
 					Rectangle rect2 = new Rectangle(0, 0, bp2.Width, bp2.Height);
 					BitmapData bmpData = bp.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
@@ -467,7 +468,6 @@ namespace CaptureScreen
 				if (openFileDialog1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
 				{
 					bp_undo = new Bitmap(picScreen.Image, picScreen.Image.Size);
-					col_undo.Add(bp_undo);
 					bp = new Bitmap(picScreen.Image, picScreen.Image.Size);
 					bp2 = (Bitmap)Bitmap.FromFile(openFileDialog1.FileName);
 					if (bp2.Size != picScreen.Image.Size)
@@ -480,6 +480,7 @@ namespace CaptureScreen
 						MessageBox.Show("Invalid Color Depth.\r\nRequired Color Depth: 24 or 32 bits per pixel.", "CaptureScreen");
 						return;
 					}
+					col_undo.Add(bp_undo);
 					Rectangle rect = new Rectangle(0, 0, bp.Width, bp.Height);
 					Rectangle rect2 = new Rectangle(0, 0, bp2.Width, bp2.Height);
 					BitmapData bmpData = bp.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
@@ -581,7 +582,6 @@ namespace CaptureScreen
 				if (openFileDialog1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
 				{
 					bp_undo = new Bitmap(picScreen.Image, picScreen.Image.Size);
-					col_undo.Add(bp_undo);
 					bp = new Bitmap(picScreen.Image, picScreen.Image.Size);
 					bp2 = (Bitmap)Bitmap.FromFile(openFileDialog1.FileName);
 					if (bp2.Size != picScreen.Image.Size)
@@ -594,6 +594,7 @@ namespace CaptureScreen
 						MessageBox.Show("Invalid Color Depth.\r\nRequired Color Depth: 24 or 32 bits per pixel.", "CaptureScreen");
 						return;
 					}
+					col_undo.Add(bp_undo);
 					Rectangle rect = new Rectangle(0, 0, bp.Width, bp.Height);
 					Rectangle rect2 = new Rectangle(0, 0, bp2.Width, bp2.Height);
 					BitmapData bmpData = bp.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);

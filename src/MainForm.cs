@@ -289,6 +289,7 @@ namespace CaptureScreen
             }
             this.Opacity = opacity;
             this.timer_Capture_Normal.Interval = delay_time;
+            this.timer_Capture_Mix.Interval = delay_time;
             this.TopMost = topMost;
             this.menu_Top.Checked = topMost;
             

@@ -146,12 +146,12 @@ namespace CaptureScreen
 		}
 		private void Button_SaveClick(object sender, System.EventArgs e)
 		{
-			// All four boxes are checked whichever mode is active, so an error left on a disabled
-			// box still blocks saving.
-			if (errorProvider1.GetError (textBox_Height) != "" || 
-				errorProvider1.GetError (textBox_Width) != "" ||
-				errorProvider1.GetError (textBox_Ratio1) != "" ||
-				errorProvider1.GetError (textBox_Ratio2) != "")
+			// Only the boxes of the active mode are checked, so an error left on a disabled box
+			// does not block saving.
+			if ((checkBox_Free.Checked && (errorProvider1.GetError (textBox_Height) != "" || 
+				errorProvider1.GetError (textBox_Width) != "")) ||
+				(!checkBox_Free.Checked && (errorProvider1.GetError (textBox_Ratio1) != "" ||
+				errorProvider1.GetError (textBox_Ratio2) != "")))
 			{				
 				return;
 			}
@@ -217,9 +217,9 @@ namespace CaptureScreen
 					ok = true;
 					try 
 					{
-						// The branch follows the final file name's extension exactly as typed, not
-						// the selected filter.
-						string ext = Path.GetExtension(saveFileDialog1.FileName);
+						// The branch follows the final file name's extension, in any case, not the
+						// selected filter.
+						string ext = Path.GetExtension(saveFileDialog1.FileName).ToLower();
 						if (ext == ".bmp")
 						{				
 							thumb.Save(saveFileDialog1.FileName, ImageFormat.Bmp); 			
@@ -415,7 +415,7 @@ namespace CaptureScreen
 				// is limited separately to 1..100.
 				if (MainForm.bp.Width > MainForm.bp.Height)
 				{
-					if ((i > (3000 / MainForm.bp.Width))||(i < 1))
+					if ((i > Math.Max(1, 3000 / MainForm.bp.Width))||(i < 1))
 					{
 						errorProvider1.SetError (textBox_Ratio1, "Invalid input");
 					}
@@ -438,7 +438,7 @@ namespace CaptureScreen
 				}
 				else
 				{
-					if ((i > (2250 / MainForm.bp.Height))||(i < 1))
+					if ((i > Math.Max(1, 2250 / MainForm.bp.Height))||(i < 1))
 					{
 						errorProvider1.SetError (textBox_Ratio1, "Invalid input");
 					}

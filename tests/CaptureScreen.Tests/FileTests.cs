@@ -203,13 +203,47 @@ namespace CaptureScreen.Tests
 				AssertRgb(40 & 100, 60 & 50, 80 & 250, Ui.Shown(form), 150, 10);
 				Ui.Call(form, "menu_Undo_Click");
 
+				// A refused mix adds no undo entry: one Undo goes back to before Invert.
+				Ui.Call(form, "menu_Invert_Click");
 				FileDlg.Answer(small);
 				Func<string> message = FileDlg.Message();
 				Ui.Call(form, "menu_Open_Dissolving_Click");
 				Assert.Equal("Invalid Image Size.\r\nRequired Size: 200 x 150", message());
+				AssertRgb(15, 35, 55, Ui.Shown(form), 10, 10);
+				Ui.Call(form, "menu_Undo_Click");
 				AssertRgb(240, 220, 200, Ui.Shown(form), 10, 10);
 			} finally {
 				MainForm.om_transparency = transparency;
+				FileDlg.Close(form);
+			}
+		}
+
+		/// <summary>A 24 bpp picture, which libgdiplus does not paint, is seen on the screen all the same.</summary>
+		[Fact]
+		public void AJpegIsShownWhenGivenAtStartAndWhenOpened()
+		{
+			string jpeg = FileDlg.TempName(".jpg");
+			using (Bitmap b = new Bitmap(200, 150, PixelFormat.Format24bppRgb)) {
+				using (Graphics g = Graphics.FromImage(b))
+					g.Clear(Dark);
+				b.Save(jpeg, ImageFormat.Jpeg);
+			}
+			MainForm form = Ui.NewMainForm(jpeg);
+			try {
+				for (int n = 0; n < 2; n++) {
+					if (n == 1) {
+						FileDlg.Answer(jpeg);
+						Ui.Call(form, "menu_Open_Click");
+					}
+					Ui.Pump(300);
+					using (Bitmap painted = new Bitmap(200, 150)) {
+						using (Graphics g = Graphics.FromImage(painted))
+							g.CopyFromScreen(form.picScreen.PointToScreen(Point.Empty), Point.Empty, painted.Size);
+						Color c = painted.GetPixel(100, 75);
+						Assert.True(Math.Abs(c.R - 40) <= 12 && Math.Abs(c.G - 60) <= 12 && Math.Abs(c.B - 80) <= 12, n + " " + c);
+					}
+				}
+			} finally {
 				FileDlg.Close(form);
 			}
 		}
@@ -241,7 +275,7 @@ namespace CaptureScreen.Tests
 			string saved = MainForm.save_strFileName;
 			long quality = MainForm.jpg_quality;
 			try {
-				string[] exts = { ".bmp", ".gif", ".png", ".tif", ".jpg" };
+				string[] exts = { ".bmp", ".gif", ".png", ".tif", ".JPG" };
 				ImageFormat[] formats = { ImageFormat.Bmp, ImageFormat.Gif, ImageFormat.Png, ImageFormat.Tiff, ImageFormat.Jpeg };
 				for (int n = 0; n < exts.Length; n++) {
 					string ext = exts[n], file = FileDlg.TempName(ext);
@@ -293,6 +327,8 @@ namespace CaptureScreen.Tests
 				Ui.Call(form, "menu_Invert_Click");
 				Clipboard.Clear();
 				Ui.Call(form, "menu_Copy_Click");
+				// The copy outlives the shown picture, which Clear disposes.
+				Ui.Call(form, "menu_Clear_Click");
 				Assert.True(Clipboard.ContainsImage());
 				Type x11 = typeof(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11");
 				object store = x11.GetField("Clipboard", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
@@ -309,7 +345,7 @@ namespace CaptureScreen.Tests
 		public void ThumbnailPreviewsAndSavesTheScaledPicture()
 		{
 			MainForm form = Ui.NewMainForm(Halves());
-			string saved = MainForm.save_strFileName, file = FileDlg.TempName(".png");
+			string saved = MainForm.save_strFileName, file = FileDlg.TempName(".PNG");
 			Size preview = Size.Empty;
 			try {
 				Ui.OnDialog<Thumb>(d => {
@@ -372,6 +408,50 @@ namespace CaptureScreen.Tests
 				Assert.True(open);
 			} finally {
 				MainForm.ratio1 = ratio1;
+				FileDlg.Close(form);
+			}
+		}
+
+		/// <summary>
+		/// A 4000 x 3000 picture takes ratio 1 (3000 / 4000 rounds to 0), and Save in Ratio mode
+		/// is not stopped by an error left on the Free mode's width.
+		/// </summary>
+		[Fact]
+		public void ThumbnailOfALargePictureSavesAtARatioWhateverTheFreeBoxesHold()
+		{
+			string big = FileDlg.TempName(".png"), file = FileDlg.TempName(".png");
+			using (Bitmap b = new Bitmap(4000, 3000)) {
+				using (Graphics g = Graphics.FromImage(b))
+					g.Clear(Light);
+				b.Save(big, ImageFormat.Png);
+			}
+			MainForm form = Ui.NewMainForm(big);
+			string saved = MainForm.save_strFileName;
+			bool free = MainForm.free;
+			int ratio1 = MainForm.ratio1, ratio2 = MainForm.ratio2;
+			try {
+				Ui.OnDialog<Thumb>(d => {
+					Ui.Find<CheckBox>(d, "checkBox_Free").Checked = true;
+					Ui.Find<TextBox>(d, "textBox_Width").Text = "5000";
+					Ui.Call(d, "TextBox_WidthValidated");
+					Ui.Find<CheckBox>(d, "checkBox_Ratio").Checked = true;
+					Ui.Find<TextBox>(d, "textBox_Ratio1").Text = "1";
+					Ui.Call(d, "TextBox_Ratio1Validated");
+					Ui.Find<TextBox>(d, "textBox_Ratio2").Text = "10";
+					Ui.Call(d, "TextBox_Ratio2Validated");
+					FileDlg.Answer(file);
+					Ui.Find<Button>(d, "button_Save").PerformClick();
+					if (d.Visible)
+						d.Close();
+				});
+				Ui.Call(form, "menu_Thumbnail_Click");
+				using (Bitmap b = new Bitmap(file))
+					Assert.Equal(new Size(400, 300), b.Size);
+			} finally {
+				MainForm.save_strFileName = saved;
+				MainForm.free = free;
+				MainForm.ratio1 = ratio1;
+				MainForm.ratio2 = ratio2;
 				FileDlg.Close(form);
 			}
 		}

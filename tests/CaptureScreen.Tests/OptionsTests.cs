@@ -66,6 +66,7 @@ namespace CaptureScreen.Tests
 				Assert.Equal("Simple Menu", Menu(form2, "menu_full_menu").Text);
 				Assert.Equal(Shortcut.CtrlShiftC, Menu(form2, "menuCapture").Shortcut);
 				Assert.Equal(500, Ui.Get<Timer>(form2, "timer_Capture_Normal").Interval);
+				Assert.Equal(500, Ui.Get<Timer>(form2, "timer_Capture_Mix").Interval);
 				Assert.Equal(0.7, MainForm.opacity, 6);
 			} finally {
 				if (form2 != null)

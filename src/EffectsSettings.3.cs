@@ -387,19 +387,19 @@ namespace CaptureScreen
 
 						//Calculate the delta between the colors
 						float deltaHue = Math.Abs( readColor_hue - colorSelected_hue );
-						// Hue lies on a 0 to 360 circle, so only gaps above 300 are folded back.
+						// Hue lies on a 0 to 360 circle, so gaps above 180 are folded back.
 						// For example, 350 against 5 gives 345, which becomes 15.
-						if( deltaHue > 300 )
+						if( deltaHue > 180 )
 						{
 							deltaHue = 360 - deltaHue;
 						}
 						float deltaSaturation = Math.Abs( readColor_saturation - colorSelected_saturation );
 						float deltaBrightnes = Math.Abs( readColor_brightnes - colorSelected_brightnes );
 
-						//If the delta is less than the needes threshold, don't convert the image to B&W
-						if( deltaHue < MainForm.hue_SG
-							&& deltaSaturation < (MainForm.saturation_SG / 100.0f)
-							&& deltaBrightnes < (MainForm.brightness_SG / 100.0f) )
+						//If the delta is not more than the needed threshold, don't convert the image to B&W
+						if( deltaHue <= MainForm.hue_SG
+							&& deltaSaturation <= (MainForm.saturation_SG / 100.0f)
+							&& deltaBrightnes <= (MainForm.brightness_SG / 100.0f) )
 						{
 							current_pixel += 4;
 						}

@@ -94,22 +94,22 @@ namespace CaptureScreen
                             color1_brightness = color1.GetBrightness();
 
                             // Hue is an angle from 0 to 360, so values near both ends are close. A
-                            // difference above 300 is wrapped: 350 against 10 gives 340, which
+                            // difference above 180 is wrapped: 350 against 10 gives 340, which
                             // becomes 20.
                             diff_hue = Math.Abs(color1_hue - color_hue);
-                            if (diff_hue > 300)
+                            if (diff_hue > 180)
                                 diff_hue = 360 - diff_hue;
 
                             diff_saturation = Math.Abs(color1_saturation - color_saturation);
                             diff_brightness = Math.Abs(color1_brightness - color_brightness);
-                            // The tolerances are compared with strict less-than, so a tolerance of
-                            // 0 never matches, not even the exact sampled colour. Saturation and
-                            // brightness tolerances are entered as percentages and scaled to the 0
-                            // to 1 range of the Color getters.
+                            // A difference equal to the tolerance still matches, so a tolerance of
+                            // 0 matches exactly the sampled colour. Saturation and brightness
+                            // tolerances are entered as percentages and scaled to the 0 to 1 range
+                            // of the Color getters.
                             if (
-                                diff_hue < MainForm.hue_ST
-                                && diff_saturation < MainForm.saturation_ST / 100f
-                                && diff_brightness < MainForm.brightness_ST / 100f
+                                diff_hue <= MainForm.hue_ST
+                                && diff_saturation <= MainForm.saturation_ST / 100f
+                                && diff_brightness <= MainForm.brightness_ST / 100f
                                 )
                             {
                                 // Only alpha is cleared. The RGB bytes stay in place, so a
@@ -1038,8 +1038,8 @@ namespace CaptureScreen
         }
 
         /// <summary>
-        /// The convolution factor has the same -100 to 100 range as the cells. Zero passes this
-        /// check.
+        /// The convolution factor has the same -100 to 100 range as the cells, less zero, which
+        /// the convolution divides by.
         /// </summary>
         private void textBox_convFactor_CE_Validated(object sender, System.EventArgs e)
         {
@@ -1049,7 +1049,7 @@ namespace CaptureScreen
 
                 textBox_convFactor_CE.Text = number.ToString();
 
-                if (number > 100 || number < -100)
+                if (number > 100 || number < -100 || number == 0)
                 {
                     errorProvider1.SetError(textBox_convFactor_CE, "Invalid input");
                     return;

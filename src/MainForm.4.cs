@@ -924,10 +924,10 @@ namespace CaptureScreen {
 							s2 = c2.GetSaturation();
 							b2 = c2.GetBrightness();
 
-							// Hue is circular. A difference above 300 degrees is folded back, so
+							// Hue is circular. A difference above 180 degrees is folded back, so
 							// 350 against 10 gives 340, which becomes 20.
 							d = Math.Abs(h1_user - h2);
-					        if(d > 300.0f) d = 360.0f - d;
+					        if(d > 180.0f) d = 360.0f - d;
 
 					        ds = Math.Abs(s1_user -s2);
 					        db = Math.Abs(b1_user -b2);
@@ -938,9 +938,10 @@ namespace CaptureScreen {
 				                    || (menu_selection.Checked == true && PointInSelectRect(i, j))) {
 								
 								// A pixel close enough to the picked colour on all three measures
-								// keeps its colour. hue_SG is in degrees; saturation_SG and
-								// brightness_SG are percentages, hence the divide by 100.
-								if (d < hue_SG && ds < saturation_SG/100.0f && db < brightness_SG/100.0f) { 
+								// (at most the tolerance) keeps its colour. hue_SG is in degrees;
+								// saturation_SG and brightness_SG are percentages, hence the divide
+								// by 100.
+								if (d <= hue_SG && ds <= saturation_SG/100.0f && db <= brightness_SG/100.0f) { 
 									// continue skips the shared nsum += 4 below, so the offset is
 									// advanced here.
 									nsum +=4;
@@ -1125,7 +1126,7 @@ namespace CaptureScreen {
 									b2 = c2.GetBrightness();
 
 									d = Math.Abs(h1_user - h2);
-							        if(d > 300.0f) d = 360.0f - d;
+							        if(d > 180.0f) d = 360.0f - d;
 
 							        ds = Math.Abs(s1_user -s2);
 							        db = Math.Abs(b1_user -b2);
@@ -1134,7 +1135,7 @@ namespace CaptureScreen {
 									// Same closeness test as selective grey, using the _ST
 									// thresholds. Here matching pixels become transparent instead
 									// of kept.
-									if (d < hue_ST && ds < saturation_ST/100.0f && db < brightness_ST/100.0f)
+									if (d <= hue_ST && ds <= saturation_ST/100.0f && db <= brightness_ST/100.0f)
 										argbValues[nsum + 3] = (byte)0;  //Transparency
 									}
 								nsum +=4;
@@ -1175,9 +1176,10 @@ namespace CaptureScreen {
 		{	
 			if (e.Button == MouseButtons.Right){
 				
-				// A right-click disarms a pending colour pick and records the point where the
-				// context menu was opened.
+				// A right-click disarms a pending colour pick with the effect it armed, and records
+				// the point where the context menu was opened.
 				color_dbclic = false;
+				selective_GrayScale = colorToTransparent = selectiveTransparent = false;
 				
 				lastPoint_context = new Point(e.X, e.Y);
 				

@@ -841,9 +841,25 @@ namespace CaptureScreen
 		}
 		#endregion No Border Mode
 
+		protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+		{
+			// Mono runs the shortcut of an item under a disabled menu (Effects while there is no
+			// picture); as on Windows, such a key runs nothing.
+			return !UnderDisabledMenu(contextMenu1, (Shortcut)keyData, false) && base.ProcessCmdKey(ref msg, keyData);
+		}
+
+		static bool UnderDisabledMenu(Menu menu, Shortcut key, bool disabled)
+		{
+			foreach (MenuItem item in menu.MenuItems)
+				if ((disabled && item.Shortcut == key) || UnderDisabledMenu(item, key, disabled || !item.Enabled))
+					return true;
+			return false;
+		}
+
 		void MainForm_KeyDown(object sender, KeyEventArgs e)
 		{
 			color_dbclic = false;
+			selective_GrayScale = colorToTransparent = selectiveTransparent = false;
 			if (WindowState == FormWindowState.Maximized)
 				return;
 

@@ -134,6 +134,23 @@ namespace CaptureScreen.Tests
 			}
 		}
 
+		/// <summary>Color Emboss divides by its factor, so 0 is refused as out of range.</summary>
+		[Fact]
+		public void ConvolutionFactorZeroIsRefused()
+		{
+			MainForm f = Fx.Open();
+			EffectsSettings es = Open(f);
+			try {
+				int before = MainForm.convFactor_CE;
+				Type(es, "convFactor_CE", "0");
+				Assert.Equal("Invalid input", Error(es, "convFactor_CE"));
+				Press(es, "Apply_CE");
+				Assert.Equal(before, MainForm.convFactor_CE);
+			} finally {
+				Close(f, es);
+			}
+		}
+
 		[Fact]
 		public void DefaultButtonsRestoreTheDefaults()
 		{

@@ -523,15 +523,80 @@ namespace CaptureScreen.Tests
 				Color u = Fx.P(5, 0);
 				Func<Color, bool> near = c => {
 					float d = Math.Abs(u.GetHue() - c.GetHue());
-					if (d > 300f) d = 360f - d;
-					return d < 30 && Math.Abs(u.GetSaturation() - c.GetSaturation()) < 0.4f
-						&& Math.Abs(u.GetBrightness() - c.GetBrightness()) < 0.3f;
+					if (d > 180f) d = 360f - d;
+					return d <= 30 && Math.Abs(u.GetSaturation() - c.GetSaturation()) <= 0.4f
+						&& Math.Abs(u.GetBrightness() - c.GetBrightness()) <= 0.3f;
 				};
 				Fx.Expect(f, c => near(c) ? fill : c, "Selective Transparent");
 				int count = 0;
 				foreach (Color c in Fx.Grid(Fx.P))
 					count += near(c) ? 1 : 0;
 				Assert.InRange(count, 4, Fx.W * Fx.H - 4);
+			} finally {
+				Ui.Close(f);
+			}
+		}
+
+		/// <summary>A key press as Mono hands it to the form (WM_KEYDOWN); true when it was taken.</summary>
+		static bool Key(MainForm f, Keys key)
+		{
+			Message m = Message.Create(f.Handle, 0x100, (IntPtr)key, IntPtr.Zero);
+			return f.PreProcessMessage(ref m);
+		}
+
+		[Fact]
+		public void AnEffectsKeyRunsOnlyWhileThereIsAPicture()
+		{
+			MainForm f = Fx.Open();
+			try {
+				Assert.True(Key(f, Keys.F9));
+				Assert.Single(Ui.Get<System.Collections.ObjectModel.Collection<Bitmap>>(f, "col_undo"));
+				Ui.Call(f, "menu_Clear_Click");
+				Assert.False(Key(f, Keys.F9));
+				Assert.Null(f.picScreen.Image);
+			} finally {
+				Ui.Close(f);
+			}
+		}
+
+		[Fact]
+		public void APickCalledOffByARightClickLeavesNoEffectArmed()
+		{
+			MainForm f = Fx.Open();
+			try {
+				Ui.Call(f, "menu_Selective_GrayScale_Click");
+				Ui.Call(f, "picScreen_MouseClick", null, new MouseEventArgs(MouseButtons.Right, 1, 3, 3, 0));
+				Ui.Call(f, "menu_ColorToTransparent_Click");
+				Fx.OnModal(d => Fx.Press(d, "Cancel"));
+				Fx.DoubleClickPixel(f, 2, 1);
+				Color picked = Fx.P(2, 1);
+				Fx.Expect(f, c => c == picked ? Color.FromArgb(0, c) : c, "Color To Transparent");
+			} finally {
+				Ui.Close(f);
+			}
+		}
+
+		/// <summary>
+		/// Red on the left, hue 287 (73 degrees from red the short way round) on the right: with
+		/// tolerances 0 only red is kept; with hue tolerance 90 both are.
+		/// </summary>
+		[Fact]
+		public void SelectiveGrayScaleMeasuresHueRoundTheCircleAndKeepsAColourAtTheTolerance()
+		{
+			Color red = Color.FromArgb(255, 0, 0), purple = Color.FromArgb(200, 0, 255);
+			MainForm f = Ui.NewMainForm(Fx.File((x, y) => x < 4 ? red : purple));
+			MainForm.selectColor_msg = false;
+			try {
+				MainForm.hue_SG = MainForm.saturation_SG = MainForm.brightness_SG = 0;
+				Ui.Call(f, "menu_Selective_GrayScale_Click");
+				Fx.DoubleClickPixel(f, 1, 1);
+				Fx.Expect(f.picScreen.Image, (x, y) => x < 4 ? red : Fx.Gray(purple), "tolerances 0");
+
+				Ui.Call(f, "menu_None_Click");
+				MainForm.hue_SG = 90; MainForm.saturation_SG = MainForm.brightness_SG = 100;
+				Ui.Call(f, "menu_Selective_GrayScale_Click");
+				Fx.DoubleClickPixel(f, 1, 1);
+				Fx.Expect(f.picScreen.Image, (x, y) => x < 4 ? red : purple, "hue tolerance 90");
 			} finally {
 				Ui.Close(f);
 			}

@@ -60,6 +60,7 @@ Public Class SelectColorBox
         TBox.AddArc(Me.Width - Arc, 0, Arc, Arc, 270, 90)
         TBox.AddArc(Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
         TBox.AddArc(0, Me.Height - Arc, Arc, Arc, 90, 90)
+        TBox.CloseFigure()
         Return TBox
     End Function
     ''' <summary>

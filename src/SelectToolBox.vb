@@ -69,6 +69,7 @@ Public Class SelectToolBox
             TBox.AddArc(Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
 
             TBox.AddArc(0, Me.Height - Arc, Arc, Arc, 90, 90)
+            TBox.CloseFigure()
             Return TBox
         Catch ex As Exception
             ' Load skips setting the region when this returns Nothing.

@@ -225,6 +225,7 @@ Public Class frmInhertirs
             FormShape.AddArc(picTitleImage.Width + 1 - ArcTop, picTitleImage.Location.Y, ArcTop, ArcTop, 270, 90)
             FormShape.AddArc(picTitleImage.Width + 1 - ArcTop, picTitleImage.Height + 1 - ArcTop, ArcTop, ArcTop, 0, 90)
             FormShape.AddArc(picTitleImage.Location.X, picTitleImage.Height + 1 - ArcTop, ArcTop, ArcTop, 90, 90)
+            FormShape.CloseFigure()
 
             ' Each button rectangle is inset 2 px on every side. A 25 px button at x 325 gives the
             ' rectangle (327, 2, 21, 21).
@@ -241,6 +242,7 @@ Public Class frmInhertirs
             FormShape.AddArc(Me.Width - Arc, Font_Line, Arc, Arc, 270, 90)
             FormShape.AddArc(Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
             FormShape.AddArc(0, Me.Height - Arc, Arc, Arc, 90, 90)
+            FormShape.CloseFigure()
             Return FormShape
         Catch ex As Exception
             Return Nothing

@@ -30,6 +30,20 @@ Public Class FormsTests
         form.Dispose()
     End Sub
 
+    <Fact>
+    Sub InhertirsPaintsItsBody()
+        Dim form As New frmInhertirs()
+        form.FormTitleText = "Title"
+        form.Show()
+        Pump()
+        Dim shot As New Bitmap(1, 1)
+        Using g As Graphics = Graphics.FromImage(shot)
+            g.CopyFromScreen(form.PointToScreen(New Point(form.Width \ 2, form.Height \ 2)), Point.Empty, shot.Size)
+        End Using
+        Assert.Equal(form.BackColor.ToArgb(), shot.GetPixel(0, 0).ToArgb())
+        form.Dispose()
+    End Sub
+
     <Theory>
     <InlineData(DialogResult.No, False)>
     <InlineData(DialogResult.Yes, True)>

@@ -133,7 +133,7 @@ Partial Class SelectToolBox
         'SelectToolBox
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.DeepSkyBlue
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnCancel)

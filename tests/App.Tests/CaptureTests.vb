@@ -17,6 +17,17 @@ Public Class CaptureTests
         form.Dispose()
     End Sub
 
+    <Fact>
+    Sub EveryToolbarButtonLiesOnTheToolbar()
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 40, 30, 140, 90)
+        Dim tools As Control = CType(Member(form, "SelectToolBox"), Control)
+        For Each button As Control In tools.Controls
+            Assert.True(tools.ClientRectangle.Contains(button.Bounds), button.Name & " " & button.Bounds.ToString())
+        Next
+        form.Dispose()
+    End Sub
+
     <Theory>
     <InlineData(True)>
     <InlineData(False)>

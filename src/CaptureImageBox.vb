@@ -172,7 +172,8 @@ Partial Public Class CaptureImageBox
     Private Sub txtDrawText_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDrawText.LostFocus
         ' Focus moving to the OK button is skipped here because that button's Click commits the
         ' text itself. This keeps the text from being drawn twice.
-        If btnDrawTextOk.Focused Then
+        ' Mono reports Focused False while the focus moves to it, but has made it the ActiveControl.
+        If btnDrawTextOk.Focused Or ActiveControl Is btnDrawTextOk Then
             Exit Sub
         End If
         btnDrawTextOk_Click(Nothing, Nothing)
@@ -181,9 +182,6 @@ Partial Public Class CaptureImageBox
     Private Sub btnDrawTextOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDrawTextOk.Click
         txtDrawText.Visible = False
         btnDrawTextOk.Visible = False
-        ' Hiding the text box and button queues repaints of the picture box. Processing them
-        ' before drawing directly through Capture_G keeps them from painting over the new text.
-        Application.DoEvents()
         If DrawTextFlag Then
             Dim _RectTemp As Rectangle
             ' Shrinks the selection by half the pen width on each side, so restoring from

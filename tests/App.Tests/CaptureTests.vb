@@ -74,6 +74,32 @@ Public Class CaptureTests
     End Sub
 
     <Fact>
+    Sub TextThenLineThenOkGiveBoth()
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 30, 20, 230, 170)
+        Dim tools As Object = Member(form, "SelectToolBox")
+        Click(tools, "btnDrawText")
+        Dim pic As PictureBox = Picture(form)
+        Mouse(pic, "Down", 60, 50)
+        CType(Member(form, "txtDrawText"), TextBox).Text = "WWW"
+        ' The click that takes the focus from the text box commits the text and picks the tool.
+        RealClick(CType(Member(tools, "btnDrawLine"), Control))
+        Mouse(pic, "Down", 50, 150)
+        Mouse(pic, "Move", 200, 150)
+        Mouse(pic, "Up", 200, 150)
+        Click(tools, "btnOK")
+        Dim source As Bitmap = Pattern(400, 300), changed As Integer = 0
+        For x As Integer = 30 To 70
+            For y As Integer = 30 To 50
+                If source.GetPixel(x + 30, y + 20) <> form.Image.GetPixel(x, y) Then changed += 1
+            Next
+        Next
+        Dim line As Color = form.Image.GetPixel(100, 130)
+        Assert.True(changed > 20 And line.B > 150 And line.R < 60, changed & " " & line.ToString())
+        form.Dispose()
+    End Sub
+
+    <Fact>
     Sub TextToolPlacesTheTextBoxAtThePressAndDrawsTheText()
         Dim form As CaptureImageBox = NewCapture()
         Drag(form, 30, 20, 230, 170)

@@ -29,6 +29,23 @@ Module Ui
         Pump(20)
     End Sub
 
+    Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
+    Declare Function XFlush Lib "libX11.so.6" (ByVal display As IntPtr) As Integer
+    Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal screen As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delay As UInteger) As Integer
+    Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal button As UInteger, ByVal press As Boolean, ByVal delay As UInteger) As Integer
+    Dim XDisplay As IntPtr = XOpenDisplay(IntPtr.Zero)
+
+    ''' <summary>A left click in the middle of c as the mouse gives it: press and release queued at
+    ''' once through the X server (XTest), then messages pumped.</summary>
+    Sub RealClick(ByVal c As Control)
+        Dim p As Point = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+        XTestFakeMotionEvent(XDisplay, -1, p.X, p.Y, 0)
+        XTestFakeButtonEvent(XDisplay, 1, True, 0)
+        XTestFakeButtonEvent(XDisplay, 1, False, 0)
+        XFlush(XDisplay)
+        Pump()
+    End Sub
+
     ''' <summary>A picture whose every pixel differs from its neighbours.</summary>
     Function Pattern(ByVal w As Integer, ByVal h As Integer) As Bitmap
         Dim b As New Bitmap(w, h)

@@ -69,6 +69,8 @@ Partial Public Class CaptureImageBox
         ' The disposals run in order inside one Try. The first one that throws, for example on a
         ' field still Nothing, ends the sequence silently. _Image is not disposed because the
         ' caller reads it through Image after closing.
+        ' A text box still open loses the focus as the form goes, and must then draw nothing.
+        DrawTextFlag = False
         Try
             PrimitiveImage.Dispose()
             PictureBoxImage.Image.Dispose()

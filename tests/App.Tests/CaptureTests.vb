@@ -44,6 +44,21 @@ Public Class CaptureTests
         Assert.True(form.IsDisposed)
     End Sub
 
+    <Fact>
+    Sub RightClickWithTheTextBoxOpenClosesQuietly()
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 30, 20, 230, 170)
+        Click(Member(form, "SelectToolBox"), "btnDrawText")
+        Mouse(Picture(form), "Down", 60, 50)
+        Dim thrown As Exception = Nothing
+        Dim caught As Threading.ThreadExceptionEventHandler = Sub(sender, e) thrown = e.Exception
+        AddHandler Application.ThreadException, caught
+        Mouse(Picture(form), "Click", 80, 50, MouseButtons.Right)
+        RemoveHandler Application.ThreadException, caught
+        Assert.Null(thrown)
+        Assert.Null(form.Image)
+    End Sub
+
     ''' <summary>The selection (30,20)-(230,170) as the picture box paints it.</summary>
     Function Shown(ByVal form As CaptureImageBox) As Bitmap
         Dim pic As PictureBox = Picture(form)

@@ -336,9 +336,10 @@ Partial Public Class CaptureImageBox
             End If
         End If
         ' The first release after a selection starts completes it, hides the zoom view and shows
-        ' the toolbar.
+        ' the toolbar; an empty selection (a click, or a drag straight across) is not completed,
+        ' and the next press starts a new one.
         If CaptureStartFlag Then
-            CaptureDoneFlag = True
+            CaptureDoneFlag = CaptureDestRect.Width > 0 And CaptureDestRect.Height > 0
             CaptureStartPosition = e.Location
             CaptureStartFlag = False
             picZoonView.Visible = False
@@ -356,7 +357,7 @@ Partial Public Class CaptureImageBox
                 SelectToolBox.Location = New Point(e.Location.X - SelectToolBox.Width, e.Location.Y - SelectToolBox.Height - SelectColorBox.Height)
             End If
             SelectToolBox.BoxBackColor = _ColorStyle
-            SelectToolBox.Visible = True
+            SelectToolBox.Visible = CaptureDoneFlag
             lblStartCaptureRemind.AutoSize = True
         End If
     End Sub
@@ -445,7 +446,7 @@ Partial Public Class CaptureImageBox
 
     Private Sub SelectToolBox_e_btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectToolBox.e_btnOK_Click
         ' The output has the selection's size and is copied from PrimitiveImage, not from the
-        ' tinted copy. A selection of zero width or height makes the Bitmap constructor throw.
+        ' tinted copy. MouseUp completes no selection of zero width or height.
         _Image = New Bitmap(CaptureDestRect.Width, CaptureDestRect.Height)
         Dim _graphics As Graphics = Graphics.FromImage(_Image)
         _graphics.DrawImage(PrimitiveImage, New Rectangle(0, 0, _Image.Width, _Image.Height), CaptureDestRect, GraphicsUnit.Pixel)

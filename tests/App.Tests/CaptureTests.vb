@@ -28,6 +28,17 @@ Public Class CaptureTests
         form.Dispose()
     End Sub
 
+    <Fact>
+    Sub OkOnAnEmptySelectionRaisesNothing()
+        Dim form As CaptureImageBox = NewCapture()
+        Mouse(Picture(form), "Down", 40, 30)
+        Mouse(Picture(form), "Up", 40, 30)
+        Click(Member(form, "SelectToolBox"), "btnOK")
+        Assert.Null(form.Image)
+        Assert.False(form.IsDisposed)
+        form.Dispose()
+    End Sub
+
     <Theory>
     <InlineData(True)>
     <InlineData(False)>

@@ -308,16 +308,15 @@ Public Class frmInhertirs
     End Sub
  
     Private Sub TimerFormRefresh_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerFormRefresh.Tick
-        ' The timer is disabled first so a slow tick is not re-entered. Only the growth branch
-        ' turns it back on, so any other branch runs once.
+        ' The timer is disabled first so a slow tick is not re-entered, and turned back on at the
+        ' end: after the slide-open it refreshes the region every second.
         TimerFormRefresh.Enabled = False
         If (FormLoadFirstFlag And _FormMovie) = True Then
             ' The window grows 10 px per tick, so going from 30 to a target of 280 takes 25 ticks.
-            ' A target that is not a multiple of 10 overshoots: 285 ends at 290. If _FormHeight is
+            ' The last step is cut short at the target: 285 ends at 285, not 290. If _FormHeight is
             ' left at 0, the slide stops on the first tick.
             If Me.Height < _FormHeight Then
-                Me.Height = Me.Height + 10
-                TimerFormRefresh.Enabled = True
+                Me.Height = Math.Min(Me.Height + 10, _FormHeight)
             Else
                 TimerFormRefresh.Interval = 1000
                 FormLoadFirstFlag = False
@@ -330,6 +329,7 @@ Public Class frmInhertirs
                 Me.Invalidate()
             End If
         End If
+        TimerFormRefresh.Enabled = True
     End Sub
     ''' <summary>
     ''' Dragging by the icon starts here: remember the press point inside the icon and the window

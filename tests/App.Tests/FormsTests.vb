@@ -44,6 +44,27 @@ Public Class FormsTests
         form.Dispose()
     End Sub
 
+    <Fact>
+    Sub InhertirsSlidesOpenToItsHeightThenKeepsRefreshing()
+        Dim form As New frmInhertirs()
+        form.FormTitleText = "T"
+        form.FormMovie = True
+        form.FormHeight = 285
+        form.Show()
+        Pump(1000)
+        Dim height As Integer = form.Height
+        form.MoodTextSize = 20
+        form.MoodText1Location = New Point(200, 0)
+        form.MoodText1OpeFlag = True
+        form.MoodText1 = "MMM"
+        Pump(1500)
+        Using g As Graphics = form.CreateGraphics()
+            Assert.True(form.Region.IsVisible(New Rectangle(200, 0, 60, 20), g))
+        End Using
+        Assert.Equal(285, height)
+        form.Dispose()
+    End Sub
+
     <Theory>
     <InlineData(DialogResult.No, False)>
     <InlineData(DialogResult.Yes, True)>

@@ -899,17 +899,20 @@ namespace CaptureScreen
             {
                 Menus_visible_true();
                 menu_full_menu.Text = "Simple Menu";
-
-                contextMenu1.Show(picScreen, lastPoint_context);
                 showall = true;
+                // Under Mono the closed menu's pointer release is still queued: handled once the
+                // reopened menu holds the pointer, it keeps dialogs opened from there from clicks.
+                Application.DoEvents();
+                contextMenu1.Show(picScreen, lastPoint_context);
             }
 
             else
             {
                 Menus_visible_false();
                 menu_full_menu.Text = "Show All";
-                contextMenu1.Show(picScreen, lastPoint_context);
                 showall = false;
+                Application.DoEvents();
+                contextMenu1.Show(picScreen, lastPoint_context);
             }
         }
 

@@ -1,0 +1,51 @@
+using System;
+using System.IO;
+using System.Threading;
+using System.Windows.Forms;
+using Xunit;
+
+namespace CaptureScreen.Tests
+{
+	public class MenuTests
+	{
+		/// <summary>
+		/// The reopened menu's loop fires no timers under Mono, so a thread posts the choice of
+		/// Options... while the menu shows, as the menu itself runs a chosen command.
+		/// </summary>
+		[Fact]
+		public void OptionsChosenFromTheReopenedMenuShowsShowAllChecked()
+		{
+			MainForm form = Ui.NewMainForm();
+			ContextMenu menu = Ui.Get<ContextMenu>(form, "contextMenu1");
+			bool chosen = false, shown = false;
+			Thread chooser = new Thread(() => {
+				for (int i = 0; i < 100 && !chosen; i++) {
+					Thread.Sleep(50);
+					form.BeginInvoke((Action)(() => {
+						Control popup = Ui.Get<Control>(menu, "Wnd");
+						if (!chosen && popup != null && popup.Visible) {
+							chosen = true;
+							Ui.Call(menu, "Hide");
+							Ui.Get<MenuItem>(form, "menu_Options").PerformClick();
+						}
+					}));
+				}
+			});
+			Ui.OnDialog<Options>(d => {
+				shown = Ui.Find<CheckBox>(d, "checkBox_ShowAll").Checked;
+				d.Close();
+			});
+			try {
+				chooser.Start();
+				Ui.Call(form, "menu_full_menu_Click");
+				Assert.True(chosen);
+				Assert.True(shown);
+			} finally {
+				chooser.Join();
+				Ui.Pump();
+				Ui.Close(form);
+				MainForm.SetDefaultSettings();
+			}
+		}
+	}
+}

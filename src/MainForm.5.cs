@@ -197,8 +197,13 @@ namespace CaptureScreen
 		/// </summary>
 		void SetHotkeys()
 		{
+			// Mono's Shortcut setter keeps the old key in the menu's table; taken off the menu,
+			// the items drop their old keys there, and put back they add the new ones.
+			MenuItem[] items = new MenuItem[contextMenu1.MenuItems.Count];
+			contextMenu1.MenuItems.CopyTo(items, 0);
+			contextMenu1.MenuItems.Clear();
 			try {
-				foreach (MenuItem menu_item_parent in contextMenu1.MenuItems) {
+				foreach (MenuItem menu_item_parent in items) {
 					if (hotkeysList.ContainsKey(menu_item_parent.Text)) {
 						menu_item_parent.Shortcut = hotkeysList[menu_item_parent.Text];
 					}
@@ -219,6 +224,7 @@ namespace CaptureScreen
 				}
 			} catch {
 			}
+			contextMenu1.MenuItems.AddRange(items);
 		}
 		void SethotkeysList()
 		{

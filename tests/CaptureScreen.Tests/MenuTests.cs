@@ -1,4 +1,5 @@
 using System;
+using System.Drawing;
 using System.IO;
 using System.Threading;
 using System.Windows.Forms;
@@ -43,6 +44,29 @@ namespace CaptureScreen.Tests
 			} finally {
 				chooser.Join();
 				Ui.Pump();
+				Ui.Close(form);
+				MainForm.SetDefaultSettings();
+			}
+		}
+
+		/// <summary>Keys reach the menu as the form passes them on: its ProcessCmdKey.</summary>
+		[Fact]
+		public void AHotkeyMovedInOptionsNoLongerAnswersItsOldKey()
+		{
+			MainForm form = Ui.NewMainForm(Ui.ImageFile(40, 30, Color.Red));
+			Message down = Message.Create(form.Handle, 0x100, IntPtr.Zero, IntPtr.Zero);
+			try {
+				Ui.OnDialog<Options>(d => {
+					Ui.Find<ListBox>(d, "listBox_Commands").SelectedItem = "Clear";
+					Ui.Find<ComboBox>(d, "comboBox_Hotkey").SelectedItem = "F12";
+					Ui.Find<Button>(d, "button_OK").PerformClick();
+				});
+				Ui.Call(form, "menu_Options_Click");
+				Ui.Call(form, "ProcessCmdKey", down, Keys.Control | Keys.Delete);
+				Assert.NotNull(form.picScreen.Image);
+				Ui.Call(form, "ProcessCmdKey", down, Keys.F12);
+				Assert.Null(form.picScreen.Image);
+			} finally {
 				Ui.Close(form);
 				MainForm.SetDefaultSettings();
 			}

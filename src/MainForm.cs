@@ -302,9 +302,6 @@ namespace CaptureScreen
             {
                 toolTip1.SetToolTip(this.picScreen, "");
             }
-            // The flag is cleared once the tooltip text is set, so later reads see false whatever
-            // the settings said.
-            tooltip = false;
 
             #region "Menu items Visibility"
             if (showall)

@@ -71,5 +71,19 @@ namespace CaptureScreen.Tests
 				MainForm.SetDefaultSettings();
 			}
 		}
+
+		[Fact]
+		public void TheTooltipSettingIsWrittenAsItWasRead()
+		{
+			MainForm form = Ui.NewMainForm();
+			try {
+				MainForm.autosave = true;
+				form.Close();
+				Assert.Contains("tooltip=True", File.ReadAllText(Ui.SettingsFile));
+			} finally {
+				Ui.Close(form);
+				MainForm.SetDefaultSettings();
+			}
+		}
 	}
 }

@@ -17,13 +17,11 @@ namespace CaptureScreen
 		}
 		
 		/// <summary>
-		/// This handler only ever clears the flag. Unchecking the box again does not set it back to
-		/// true.
+		/// The flag follows the box: ticked, the note is not shown again; unticked, it is.
 		/// </summary>
 		void checkBox_Show_CheckedChanged(object sender, EventArgs e)
 		{
-			if (checkBox_Show.Checked == true)
-				MainForm.show_AboutNoBorderMode = false;
+			MainForm.show_AboutNoBorderMode = !checkBox_Show.Checked;
 		}
 
 		protected override void Dispose(bool disposing)

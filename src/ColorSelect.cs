@@ -29,7 +29,7 @@ namespace CaptureScreen
 		}
 
 		/// <summary>
-		/// Only the asking effect's message is stopped. As in AboutNoBorderMode, unchecking the
+		/// Only the asking effect's message is stopped. Unchecking the
 		/// box again does not bring it back.
 		/// </summary>
 		void checkBox_Show_CheckedChanged(object sender, EventArgs e)

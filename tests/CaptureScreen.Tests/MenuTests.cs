@@ -85,5 +85,24 @@ namespace CaptureScreen.Tests
 				MainForm.SetDefaultSettings();
 			}
 		}
+
+		[Fact]
+		public void TheNoBorderNoteShowsAgainWhenDontShowIsUnticked()
+		{
+			MainForm form = Ui.NewMainForm();
+			try {
+				Ui.Call(form, "menu_No_Border_Mode_Click");
+				AboutNoBorderMode note = Ui.Get<AboutNoBorderMode>(form, "anbm");
+				Ui.Find<CheckBox>(note, "checkBox_Show").Checked = true;
+				Ui.Find<CheckBox>(note, "checkBox_Show").Checked = false;
+				Ui.Call(form, "menu_No_Border_Mode_Click");
+				Ui.Call(form, "menu_No_Border_Mode_Click");
+				Assert.NotSame(note, Ui.Get<AboutNoBorderMode>(form, "anbm"));
+				Ui.Call(form, "menu_No_Border_Mode_Click");
+			} finally {
+				MainForm.show_AboutNoBorderMode = true;
+				Ui.Close(form);
+			}
+		}
 	}
 }

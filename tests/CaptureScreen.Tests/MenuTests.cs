@@ -18,9 +18,9 @@ namespace CaptureScreen.Tests
 		{
 			MainForm form = Ui.NewMainForm();
 			ContextMenu menu = Ui.Get<ContextMenu>(form, "contextMenu1");
-			bool chosen = false, shown = false;
+			bool chosen = false, shown = false, done = false;
 			Thread chooser = new Thread(() => {
-				for (int i = 0; i < 100 && !chosen; i++) {
+				while (!done) {
 					Thread.Sleep(50);
 					form.BeginInvoke((Action)(() => {
 						Control popup = Ui.Get<Control>(menu, "Wnd");
@@ -42,6 +42,7 @@ namespace CaptureScreen.Tests
 				Assert.True(chosen);
 				Assert.True(shown);
 			} finally {
+				done = true;
 				chooser.Join();
 				Ui.Pump();
 				Ui.Close(form);

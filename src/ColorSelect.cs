@@ -29,20 +29,17 @@ namespace CaptureScreen
 		}
 
 		/// <summary>
-		/// Only the asking effect's message is stopped. Unchecking the
-		/// box again does not bring it back.
+		/// Only the asking effect's message follows the box: ticked, it is not shown again;
+		/// unticked, it is.
 		/// </summary>
 		void checkBox_Show_CheckedChanged(object sender, EventArgs e)
 		{
-			if (checkBox_Show.Checked == true)
-			{
-				if (MainForm.click_SG)
-					MainForm.show_ColorSelect_SG = false;
-				if (MainForm.click_CT)
-					MainForm.show_ColorSelect_CT = false;
-				if (MainForm.click_ST)
-					MainForm.show_ColorSelect_ST = false;
-			}
+			if (MainForm.click_SG)
+				MainForm.show_ColorSelect_SG = !checkBox_Show.Checked;
+			if (MainForm.click_CT)
+				MainForm.show_ColorSelect_CT = !checkBox_Show.Checked;
+			if (MainForm.click_ST)
+				MainForm.show_ColorSelect_ST = !checkBox_Show.Checked;
 		}
 
 		void button_OK_Click(object sender, EventArgs e)

@@ -140,8 +140,9 @@ namespace CaptureScreen.Tests
 		}
 
 		/// <summary>
-		/// The message shows once: its check box stops it for Selective GrayScale only. The
-		/// double-click then keeps the picked blue and greys the red.
+		/// The message shows until its check box is left ticked (ticked then unticked, it shows
+		/// again), and stops it for Selective GrayScale only. The double-click then keeps the
+		/// picked blue and greys the red.
 		/// </summary>
 		[Fact]
 		public void SelectiveGrayScaleAsksOnceThenGreysTheOtherColours()
@@ -158,14 +159,17 @@ namespace CaptureScreen.Tests
 			MainForm.show_ColorSelect_CT = true;
 			MainForm.selectColor_msg = true;
 			MainForm form = Ui.NewMainForm(file);
+			int shows = 0;
 			try {
 				using (DialogWatch watch = new DialogWatch(f => f is ColorSelect, f => {
 					Ui.Find<CheckBox>(f, "checkBox_Show").Checked = true;
+					Ui.Find<CheckBox>(f, "checkBox_Show").Checked = ++shows > 1;
 					Click(f, "button_OK");
 				})) {
 					Ui.Call(form, "menu_Selective_GrayScale_Click");
 					Ui.Call(form, "menu_Selective_GrayScale_Click");
-					Assert.Equal(1, watch.Count);
+					Ui.Call(form, "menu_Selective_GrayScale_Click");
+					Assert.Equal(2, watch.Count);
 				}
 				Assert.True(MainForm.show_ColorSelect_CT);
 

@@ -419,12 +419,7 @@ namespace CaptureScreen.Tests
 		[Fact]
 		public void ThumbnailOfALargePictureSavesAtARatioWhateverTheFreeBoxesHold()
 		{
-			string big = FileDlg.TempName(".png"), file = FileDlg.TempName(".png");
-			using (Bitmap b = new Bitmap(4000, 3000)) {
-				using (Graphics g = Graphics.FromImage(b))
-					g.Clear(Light);
-				b.Save(big, ImageFormat.Png);
-			}
+			string big = Ui.ImageFile(4000, 3000, Light), file = FileDlg.TempName(".png");
 			MainForm form = Ui.NewMainForm(big);
 			string saved = MainForm.save_strFileName;
 			bool free = MainForm.free;
@@ -453,6 +448,7 @@ namespace CaptureScreen.Tests
 				MainForm.ratio1 = ratio1;
 				MainForm.ratio2 = ratio2;
 				FileDlg.Close(form);
+				File.Delete(big);
 			}
 		}
 	}

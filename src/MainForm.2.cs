@@ -174,6 +174,7 @@ namespace CaptureScreen
 				                	p2, x, y, CopyPixelOperation.SourceCopy | CopyPixelOperation.CaptureBlt);  /* Cut it out and put into bitmap */
 
 				// FromHbitmap makes a GDI+ copy, so the GDI bitmap p4 can be deleted afterwards.
+				bmp.Dispose();
 				bmp = Image.FromHbitmap(p4);		                    
 	
 			  	// The original object is selected back into the memory DC before the bitmap and DC
@@ -397,6 +398,9 @@ namespace CaptureScreen
 				// Save as Tif format	
 				else if (str_extension == ".tif" || str_extension == ".tiff") currbitmap.Save(saveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Tiff);	
 
+				// Any other extension writes nothing, and is reported as an error.
+				else throw new ArgumentException("Invalid File Type: " + str_extension);
+
 	      	} catch (Exception ex) {
                 this.TopMost = false;
 		        MessageBox.Show(ex.Message, this.Text);
@@ -459,7 +463,9 @@ namespace CaptureScreen
 					printDocument1.Print();
 				}
 			} 
-			catch {}
+			catch (Exception ex) {
+				MessageBox.Show(ex.Message, this.Text);
+			}
 			finally {
 				TopMost = topMost;
 				menu_Top.Checked = topMost;							

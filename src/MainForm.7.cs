@@ -166,12 +166,12 @@ namespace CaptureScreen
         private void menu_Capture_Dissolving_Click(object sender, System.EventArgs e)
         {
             #region Capture Screen
-            // The capture keeps the size of the current screenshot so that it lines up pixel for
-            // pixel with bp.
-            if (bmp != null)
+            // The capture keeps the size of the shown picture, which bp copies, so that it lines up
+            // pixel for pixel with bp.
+            if (picScreen.Image != null)
             {
-                w = bmp.Width;
-                h = bmp.Height;
+                w = picScreen.Image.Width;
+                h = picScreen.Image.Height;
             }
 
             else
@@ -285,6 +285,7 @@ namespace CaptureScreen
                 BitBlt(hmemdc, 0, 0, w, h, hwdc, x, y, CopyPixelOperation.SourceCopy | CopyPixelOperation.CaptureBlt);
                 // FromHbitmap makes its own copy of the pixels, so the GDI bitmap can be deleted
                 // right after.
+                bp2.Dispose();
                 bp2 = System.Drawing.Image.FromHbitmap(hbitmap);
                 // The old bitmap is selected back into the memory DC before the GDI bitmap is
                 // deleted, because GDI does not delete a bitmap while it is selected into a DC.
@@ -675,10 +676,10 @@ namespace CaptureScreen
         private void menu_Capture_Mix1_Click(object sender, System.EventArgs e)
         {
             #region Capture Screen
-            if (bmp != null)
+            if (picScreen.Image != null)
             {
-                w = bmp.Width;
-                h = bmp.Height;
+                w = picScreen.Image.Width;
+                h = picScreen.Image.Height;
             }
 
             else
@@ -753,10 +754,10 @@ namespace CaptureScreen
         private void menu_Capture_Mix2_Click(object sender, System.EventArgs e)
         {
             #region Capture Screen
-            if (bmp != null)
+            if (picScreen.Image != null)
             {
-                w = bmp.Width;
-                h = bmp.Height;
+                w = picScreen.Image.Width;
+                h = picScreen.Image.Height;
             }
 
             else

@@ -241,6 +241,11 @@ namespace CaptureScreen
 						{
 							thumb.Save(saveFileDialog1.FileName, ImageFormat.Tiff);
 						}
+						// Any other extension writes nothing, and takes the failed write's path.
+						else
+						{
+							throw new ArgumentException("Invalid File Type: " + ext);
+						}
 					}				
 					catch (Exception ex)
 					{
@@ -251,7 +256,10 @@ namespace CaptureScreen
 					MainForm.save_strFileName = saveFileDialog1.FileName;
 				}
 			}
-			catch{}
+			catch (Exception ex)
+			{
+				System.Windows.Forms.MessageBox.Show(ex.Message, "CaptureScreen");
+			}
 			finally
 			{	
 				// The scaled bitmap is disposed on every path. The preview keeps its own separate
@@ -524,6 +532,8 @@ namespace CaptureScreen
 			}
 			try
 			{
+				// The previous preview is released once the new one is shown.
+				Image old = pictureBox1.Image;
 				if (radioButton_Method1.Checked)
 				{
 					Bitmap result = new System.Drawing.Bitmap(newWidth, newHeight);
@@ -540,6 +550,7 @@ namespace CaptureScreen
 					Image.GetThumbnailImageAbort callback = new Image.GetThumbnailImageAbort(ThumbnailCallback);					
 					pictureBox1.Image = (Bitmap) MainForm.bp.GetThumbnailImage(newWidth, newHeight, callback, new IntPtr());
 				}
+				if (old != null) old.Dispose();
 			}
 			catch {}
 		}		

@@ -293,6 +293,14 @@ namespace CaptureScreen.Tests
 					}
 				}
 				long high = new FileInfo(MainForm.save_strFileName).Length;
+				// An unknown extension writes nothing and says so; the title keeps the last save.
+				string title = form.Text, unknown = FileDlg.TempName(".xyz");
+				FileDlg.Answer(unknown);
+				Func<string> refused = FileDlg.Message();
+				Ui.Call(form, "menuSave_Click");
+				Assert.Equal("Invalid File Type: .xyz", refused());
+				Assert.False(File.Exists(unknown));
+				Assert.Equal(title, form.Text);
 				MainForm.jpg_quality = 10;
 				string low = FileDlg.TempName(".jpg");
 				FileDlg.Answer(low);
@@ -362,6 +370,19 @@ namespace CaptureScreen.Tests
 					AssertRgb(240, 220, 200, b, 10, 19);
 					AssertRgb(40, 60, 80, b, 40, 19);
 				}
+
+				// An unknown extension writes nothing and says so; the last save's name is kept.
+				string unknown = FileDlg.TempName(".xyz");
+				Func<string> refused = null;
+				Ui.OnDialog<Thumb>(d => {
+					FileDlg.Answer(unknown);
+					refused = FileDlg.Message();
+					Ui.Find<Button>(d, "button_Save").PerformClick();
+				});
+				Ui.Call(form, "menu_Thumbnail_Click");
+				Assert.Equal("Invalid File Type: .xyz", refused());
+				Assert.False(File.Exists(unknown));
+				Assert.Equal(file, MainForm.save_strFileName);
 			} finally {
 				MainForm.save_strFileName = saved;
 				FileDlg.Close(form);

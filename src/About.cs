@@ -7,7 +7,7 @@ namespace CaptureScreen
 {
 	/// <summary>
 	/// Shows the program's name and version. MainForm.version already holds both, e.g.
-	/// "CaptureScreen 2.0.0000", as read from the assembly at start.
+	/// "CaptureScreen 2.0.9480.12345", as read from the assembly at start.
 	/// </summary>
 	public class About : Form
 	{

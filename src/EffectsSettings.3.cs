@@ -424,6 +424,7 @@ namespace CaptureScreen
 				imagebmp.UnlockBits( bmpData );
 
 				//Update image
+				if (pictureBox2_SG.Image != pictureBox1_SG.Image) pictureBox2_SG.Image.Dispose();
 				pictureBox2_SG.Image = (Image)imagebmp;
 			}
 			catch{}

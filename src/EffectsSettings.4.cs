@@ -10,11 +10,12 @@ namespace CaptureScreen
     {
         private void pictureBox1_ST_DoubleClick(object sender, System.EventArgs e)
         {
+            Bitmap bitmap = null;
             try
             {
                 // Works on a copy made through the Bitmap(Image, Size) constructor, so the source
                 // picture keeps its pixels and only pictureBox2_ST shows the result.
-                Bitmap bitmap = new Bitmap(pictureBox1_ST.Image, pictureBox1_ST.Image.Size);
+                bitmap = new Bitmap(pictureBox1_ST.Image, pictureBox1_ST.Image.Size);
 
                 int x = Control.MousePosition.X
                         - this.Location.X
@@ -27,8 +28,8 @@ namespace CaptureScreen
 
                 // The mouse position is turned into bitmap coordinates by removing the form
                 // origin, the MainForm border sizes and fixed offsets of 4 and 22. If the click
-                // lands outside the bitmap, GetPixel throws and the empty catch leaves the result
-                // picture unchanged.
+                // lands outside the bitmap, GetPixel throws and the catch drops the copy, leaving
+                // the result picture unchanged.
                 Color pixelColor = bitmap.GetPixel(x, y);
 
                 // Alpha is forced to 255 so the reference hue, saturation and brightness come from
@@ -126,9 +127,11 @@ namespace CaptureScreen
                 Marshal.Copy(pixelBufferArr, 0, iptr, totalBytes);
                 bitmap.UnlockBits(bitmapData);
 
+                // The last result is released; the source picture, shown here at first, is kept.
+                if (pictureBox2_ST.Image != pictureBox1_ST.Image) pictureBox2_ST.Image.Dispose();
                 pictureBox2_ST.Image = bitmap;
             }
-            catch { };
+            catch { if (bitmap != null) bitmap.Dispose(); };
         }
 
         /// <summary>
@@ -379,6 +382,7 @@ namespace CaptureScreen
                 Marshal.Copy(pixelBufferArr, 0, iptr, totalBytes);
                 bitmap.UnlockBits(bitmapData);
 
+                if (pictureBox2_Psychedelic.Image != pictureBox1_Psychedelic.Image) pictureBox2_Psychedelic.Image.Dispose();
                 pictureBox2_Psychedelic.Image = bitmap;
             }
             catch { };
@@ -524,6 +528,7 @@ namespace CaptureScreen
                 Marshal.Copy(pixelBufferArr, 0, iptr, totalBytes);
                 bitmap.UnlockBits(bitmapData);
 
+                if (pictureBox2_Psychedelic.Image != pictureBox1_Psychedelic.Image) pictureBox2_Psychedelic.Image.Dispose();
                 pictureBox2_Psychedelic.Image = bitmap;
             }
             catch { };
@@ -661,6 +666,7 @@ namespace CaptureScreen
                 Marshal.Copy(pixelBufferArr, 0, iptr, totalBytes);
                 bitmap.UnlockBits(bitmapData);
 
+                if (pictureBox2_Psychedelic.Image != pictureBox1_Psychedelic.Image) pictureBox2_Psychedelic.Image.Dispose();
                 pictureBox2_Psychedelic.Image = bitmap;
             }
             catch { };

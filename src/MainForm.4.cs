@@ -387,6 +387,7 @@ namespace CaptureScreen {
 			
 			SetSize setSize = new SetSize();
 			setSize.ShowDialog();		
+			setSize.Dispose();
 
 			try{
 			if (ok == true)
@@ -815,6 +816,7 @@ namespace CaptureScreen {
 				if (selectColor_msg == true){
 					ColorSelect colorselect = new ColorSelect();
 					colorselect.ShowDialog();
+					colorselect.Dispose();
 				}
 			}
 
@@ -847,8 +849,8 @@ namespace CaptureScreen {
 				}
 				
 				bp = new Bitmap(picScreen.Image, picScreen. Image.Size);
-				// GetPixel throws when the point lies outside the image. The catch then keeps the
-				// previous red_user, green_user and blue_user values.
+				// GetPixel throws when the point lies outside the image. The catch then ends the
+				// handler: no effect runs, and the pick stays armed for the next double-click.
 				Color c = bp.GetPixel(x, y);
 				
 				red_user = c.R;
@@ -859,7 +861,7 @@ namespace CaptureScreen {
 			    	bp.Dispose();
 			    	bp = null;
 				};
-			} catch {}
+			} catch { return; }
 			
 		    
 			// Only one mode runs per double-click, checked in this order: selective grey,

@@ -64,6 +64,7 @@ namespace CaptureScreen
 			{
 				ColorSelect cs = new ColorSelect();
 				cs.ShowDialog();
+				cs.Dispose();
 			}
 			color_dbclic=true;
 			colorToTransparent = true;
@@ -78,6 +79,7 @@ namespace CaptureScreen
 			{
 				ColorSelect cs = new ColorSelect();
 				cs.ShowDialog();
+				cs.Dispose();
 			}
 			color_dbclic=true;
 			selectiveTransparent = true;
@@ -175,6 +177,8 @@ namespace CaptureScreen
 			}
 			finally
 			{
+				// The loaded file is released on every path.
+				if (bp2 != null) { bp2.Dispose(); bp2 = null; }
 				this.TopMost = topMost;
 				menu_Top.Checked = topMost;
 			}
@@ -451,6 +455,8 @@ namespace CaptureScreen
 			}
 			finally
 			{
+				// The loaded file is released on every path.
+				if (bp2 != null) { bp2.Dispose(); bp2 = null; }
 				this.TopMost = topMost;
 				menu_Top.Checked = topMost;
 			}
@@ -565,6 +571,8 @@ namespace CaptureScreen
 			}
 			finally
 			{
+				// The loaded file is released on every path.
+				if (bp2 != null) { bp2.Dispose(); bp2 = null; }
 				this.TopMost = topMost;
 				menu_Top.Checked = topMost;
 			}
@@ -706,6 +714,8 @@ namespace CaptureScreen
 			}
 			finally
 			{
+				// The loaded file is released on every path.
+				if (bp2 != null) { bp2.Dispose(); bp2 = null; }
 				this.TopMost = topMost;
 				menu_Top.Checked = topMost;
 			}

@@ -228,15 +228,14 @@ namespace CaptureScreen
             //display Version
             try
             {
-                // LoadFrom throws if the executable is not in the startup folder, and Substring
-                // throws if fewer than eight characters follow the first '='. Either way the empty
-                // catch leaves version unchanged.
+                // LoadFrom throws if the executable is not in the startup folder; the empty catch
+                // then leaves version unchanged.
                 System.Reflection.Assembly assemblyInstance = System.Reflection.Assembly.LoadFrom(System.Windows.Forms.Application.StartupPath + @"\CaptureScreen.exe");
                 string fullName = assemblyInstance.FullName;
-                // In an assembly FullName the first '=' is the one after "Version", so the eight
-                // characters taken start at the version number.
+                // In an assembly FullName the first '=' is the one after "Version", and the version
+                // number runs from there to the next ','.
                 int pos = assemblyInstance.FullName.IndexOf("=");
-                version = "CaptureScreen " + fullName.Substring(pos + 1, 8);
+                version = "CaptureScreen " + fullName.Substring(pos + 1, fullName.IndexOf(',', pos) - pos - 1);
             }
             catch
             {

@@ -108,12 +108,14 @@ Partial Public Class CaptureImageBox
             ' A pen with alpha 100 and a width equal to the image height, drawn across the middle
             ' row, tints the whole working copy in one stroke. For a 1920x1080 image, a 1080-pixel
             ' pen runs along y = 540 from x = 0 to 1920. PrimitiveImage keeps the untinted pixels.
+            Capture_Pen.Dispose()
             Capture_Pen = New Pen(Color.FromArgb(100, _ColorStyle.R, _ColorStyle.G, _ColorStyle.B), CInt(CaptureImageTemp.Height))
             Dim _graphics As Graphics = Graphics.FromImage(CaptureImageTemp)
             _graphics.DrawLine(Capture_Pen, 0, CInt(CaptureImageTemp.Height / 2), CInt(CaptureImageTemp.Width), CInt(CaptureImageTemp.Height / 2))
             PictureBoxImage.Image = CaptureImageTemp
             ' Restores the 2-pixel outline pen after the tint. Its width sets the outline in Paint
             ' and the inset of the text area.
+            Capture_Pen.Dispose()
             Capture_Pen = New Pen(_ColorStyle, 2)
             _graphics.Dispose()
         Catch ex As Exception
@@ -137,7 +139,7 @@ Partial Public Class CaptureImageBox
     End Sub
 
     ''' <summary>
-    ''' Forces the form back to maximized and on top.
+    ''' When MinimumSize changes, puts the form back to maximized and on top.
     ''' </summary>
     Private Sub CaptureImageBox_MinimumSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MinimumSizeChanged
         WindowState = FormWindowState.Maximized
@@ -197,14 +199,16 @@ Partial Public Class CaptureImageBox
             Draw_G.DrawImage(DrawImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
             If txtDrawText.Text <> "" Then
                 Dim j As Byte
-                For j = 0 To txtDrawText.Lines.Length - 1
-                    Capture_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, New SolidBrush(txtDrawText.ForeColor), _
-                                   txtDrawText.Location.X, _
-                                   txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
-                    Draw_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, New SolidBrush(txtDrawText.ForeColor), _
-                                   txtDrawText.Location.X, _
-                                   txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
-                Next
+                Using TextBrush As New SolidBrush(txtDrawText.ForeColor)
+                    For j = 0 To txtDrawText.Lines.Length - 1
+                        Capture_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, TextBrush, _
+                                       txtDrawText.Location.X, _
+                                       txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
+                        Draw_G.DrawString(txtDrawText.Lines(j), txtDrawText.Font, TextBrush, _
+                                       txtDrawText.Location.X, _
+                                       txtDrawText.Location.Y + j * txtDrawText.Font.Height + 2)
+                    Next
+                End Using
             End If
         End If
 
@@ -450,6 +454,7 @@ Partial Public Class CaptureImageBox
         _Image = New Bitmap(CaptureDestRect.Width, CaptureDestRect.Height)
         Dim _graphics As Graphics = Graphics.FromImage(_Image)
         _graphics.DrawImage(PrimitiveImage, New Rectangle(0, 0, _Image.Width, _Image.Height), CaptureDestRect, GraphicsUnit.Pixel)
+        _graphics.Dispose()
         DialogResult = DialogResult.OK
         Me.Close()
     End Sub
@@ -458,6 +463,7 @@ Partial Public Class CaptureImageBox
         _Image = New Bitmap(CaptureDestRect.Width, CaptureDestRect.Height)
         Dim _graphics As Graphics = Graphics.FromImage(_Image)
         _graphics.DrawImage(PrimitiveImage, New Rectangle(0, 0, _Image.Width, _Image.Height), CaptureDestRect, GraphicsUnit.Pixel)
+        _graphics.Dispose()
         Dim _SaveFileDialog As New SaveFileDialog()
         _SaveFileDialog.AddExtension = True
         _SaveFileDialog.DefaultExt = ".jpg"
@@ -482,7 +488,15 @@ Partial Public Class CaptureImageBox
                 End Try
             End If
             Try
-                _Image.Save(_FileName)
+                ' A Bitmap made in memory has no file format of its own, so the extension picks it.
+                Select Case IO.Path.GetExtension(_FileName).ToLower()
+                    Case ".jpg", ".jpeg"
+                        _Image.Save(_FileName, Imaging.ImageFormat.Jpeg)
+                    Case ".bmp"
+                        _Image.Save(_FileName, Imaging.ImageFormat.Bmp)
+                    Case Else
+                        _Image.Save(_FileName, Imaging.ImageFormat.Png)
+                End Select
             Catch ex As Exception
                 MsgBox("保存失败,请确认你是否有当前目录的读写权限")
                 Exit Sub

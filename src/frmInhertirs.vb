@@ -152,7 +152,8 @@ Public Class frmInhertirs
             ' part of the Region.
             Dim FormRegion As GraphicsPath = SetInitialFormShape()
             If FormRegion IsNot Nothing Then
-                Me.Region = New Region(SetInitialFormShape())
+                Me.Region = New Region(FormRegion)
+                FormRegion.Dispose()
                 Me.Invalidate()
             End If
         End Set
@@ -180,14 +181,16 @@ Public Class frmInhertirs
 
         Dim FormRegion As GraphicsPath = SetInitialFormShape()
         If FormRegion IsNot Nothing Then
-            Me.Region = New Region(SetInitialFormShape())
+            Me.Region = New Region(FormRegion)
+            FormRegion.Dispose()
             Me.Invalidate()
         End If
     End Sub
     ''' <summary>
     ''' Builds the window outline from the title text glyphs, the optional mood texts, the rounded
-    ''' icon box, the three button rectangles and the rounded body below the title. Any exception,
-    ''' such as a missing 宋体 font, returns Nothing, and callers then keep the old Region.
+    ''' icon box, the three button rectangles and the rounded body below the title. The text takes
+    ''' 宋体, or the default family where it is not installed. Any exception returns Nothing, and
+    ''' callers then keep the old Region.
     ''' </summary>
     Public Overridable Function SetInitialFormShape() As GraphicsPath
         Try
@@ -203,7 +206,8 @@ Public Class frmInhertirs
             Else
                 TitleText = _FormTitleText
             End If
-            Dim Font_Family As FontFamily = New FontFamily("宋体")
+            Dim Title_Font As Font = New Font("宋体", TitleHeight)
+            Dim Font_Family As FontFamily = Title_Font.FontFamily
             Dim Font_Style As Int32 = CInt(System.Drawing.FontStyle.Bold)
             Dim Font_Size As Single = TitleHeight
             Dim Font_Location As Point = New Point(TitleHeight, 0)
@@ -243,6 +247,7 @@ Public Class frmInhertirs
             FormShape.AddArc(Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
             FormShape.AddArc(0, Me.Height - Arc, Arc, Arc, 90, 90)
             FormShape.CloseFigure()
+            Title_Font.Dispose()
             Return FormShape
         Catch ex As Exception
             Return Nothing
@@ -270,6 +275,7 @@ Public Class frmInhertirs
                 g.DrawLine(LineColor, Me.Width, Me.Height - j, 0, Me.Height - j)
                 g.DrawArc(LineColor, 0, Me.Height - Arc, Arc, Arc, 90, 90)
                 g.DrawLine(LineColor, j, Me.Height, j, LineIndex)
+                LineColor.Dispose()
             Next
             ' Title stripes are drawn every 2 px, with alpha falling by 16 per stripe. With
             ' TitleHeight 25, j runs 0..12 and the last alpha is 8. At TitleHeight 26 or more the
@@ -277,6 +283,7 @@ Public Class frmInhertirs
             For j As Byte = 0 To TitleHeight \ 2
                 LineColor = New Pen(Color.FromArgb(200 - (j * 16), 255, 5, 5), 2)
                 g.DrawLine(LineColor, picTitleImage.Width + 2, j * 2, btnFormClose.Location.X - 2, j * 2)
+                LineColor.Dispose()
             Next
             Return
         Catch ex As Exception
@@ -293,6 +300,7 @@ Public Class frmInhertirs
         g.DrawArc(LineColor, picTitleImage.Width + 1 - Arc, picTitleImage.Height + 1 - Arc, Arc, Arc, 0, 90)
         g.DrawArc(LineColor, picTitleImage.Location.X, picTitleImage.Height + 1 - Arc, Arc, Arc, 90, 90)
         g.DrawRectangle(LineColor, New Rectangle(picTitleImage.Location.X - 1, picTitleImage.Location.Y - 1, picTitleImage.Width, picTitleImage.Height))
+        LineColor.Dispose()
     End Sub
     Private Sub frmInhertirs_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Me.Width < 366 Then
@@ -302,7 +310,8 @@ Public Class frmInhertirs
         End If
         Dim FormRegion As GraphicsPath = SetInitialFormShape()
         If FormRegion IsNot Nothing Then
-            Me.Region = New Region(SetInitialFormShape())
+            Me.Region = New Region(FormRegion)
+            FormRegion.Dispose()
             Me.Invalidate()
         End If
     End Sub
@@ -325,7 +334,8 @@ Public Class frmInhertirs
         Else
             Dim FormRegion As GraphicsPath = SetInitialFormShape()
             If FormRegion IsNot Nothing Then
-                Me.Region = New Region(SetInitialFormShape())
+                Me.Region = New Region(FormRegion)
+                FormRegion.Dispose()
                 Me.Invalidate()
             End If
         End If

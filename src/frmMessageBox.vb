@@ -36,7 +36,10 @@ Public Class frmMessageBox
       Dim i As Drawing2D.GraphicsPath
       i = SetInitialFormShape()
       If i IsNot Nothing Then
-        Me.Region = New Region(SetInitialFormShape())
+        Dim OldRegion As Region = Me.Region
+        Me.Region = New Region(i)
+        i.Dispose()
+        If OldRegion IsNot Nothing Then OldRegion.Dispose()
         Me.Invalidate()
       End If
     End Set
@@ -56,7 +59,10 @@ Public Class frmMessageBox
     Dim gp As Drawing2D.GraphicsPath
     gp = SetInitialFormShape()
     If gp IsNot Nothing Then
-      Me.Region = New Region(SetInitialFormShape())
+      Dim OldRegion As Region = Me.Region
+      Me.Region = New Region(gp)
+      gp.Dispose()
+      If OldRegion IsNot Nothing Then OldRegion.Dispose()
       Me.Invalidate()
     End If
   End Sub
@@ -71,15 +77,17 @@ Public Class frmMessageBox
       Dim Brush As New Drawing2D.GraphicsPath
 
       ' Style 1 is bold, and the text starts at the form's top-left, so only glyph pixels stay
-      ' visible and clickable.
-      With Brush
-        '可以加文字
-        '文字的区域（此处的文字将被做成异型窗体）
-        '第四个参数为文字的大小
-        .AddString(_Message, New FontFamily("宋体"), 1, _TextSize, _
-        New Point(0, 0), StringFormat.GenericDefault)
+      ' visible and clickable. A Font falls back to the default family where 宋体 is not installed.
+      Using TextFont As New Font("宋体", _TextSize)
+        With Brush
+          '可以加文字
+          '文字的区域（此处的文字将被做成异型窗体）
+          '第四个参数为文字的大小
+          .AddString(_Message, TextFont.FontFamily, 1, _TextSize, _
+          New Point(0, 0), StringFormat.GenericDefault)
 
-      End With
+        End With
+      End Using
 
       Return Brush
 
@@ -99,7 +107,10 @@ Public Class frmMessageBox
     '第二步，重新刷新窗体，Invalidate
     Dim gp As Drawing2D.GraphicsPath = SetInitialFormShape()
     If gp IsNot Nothing Then
+      Dim OldRegion As Region = Me.Region
       Me.Region = New Region(gp)
+      gp.Dispose()
+      If OldRegion IsNot Nothing Then OldRegion.Dispose()
       Me.Invalidate()
     End If
   End Sub

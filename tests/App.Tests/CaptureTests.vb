@@ -18,6 +18,23 @@ Public Class CaptureTests
     End Sub
 
     <Fact>
+    Sub SaveWritesTheSelectionInTheChosenFileType()
+        Dim form As CaptureImageBox = NewCapture()
+        Drag(form, 40, 30, 140, 90)
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim file As String = IO.Path.Combine(folder, "selection.bmp")
+        AnswerFile(file)
+        Click(Member(form, "SelectToolBox"), "btnSave")
+        Assert.Equal(DialogResult.OK, form.DialogResult)
+        Using saved As Image = Image.FromFile(file)
+            Assert.Equal(Imaging.ImageFormat.Bmp.Guid, saved.RawFormat.Guid)
+            Assert.Equal(New Size(100, 60), saved.Size)
+        End Using
+        IO.Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
     Sub EveryToolbarButtonLiesOnTheToolbar()
         Dim form As CaptureImageBox = NewCapture()
         Drag(form, 40, 30, 140, 90)

@@ -82,6 +82,27 @@ Module Ui
         Mouse(pic, "Up", x2, y2)
     End Sub
 
+    ''' <summary>Types path into the next file dialog (Mono's own form) and presses its OK button,
+    ''' from a timer. The dialog opens in path's folder.</summary>
+    Sub AnswerFile(ByVal path As String)
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue") _
+            .Invoke(Nothing, New Object() {"FileDialog", "LastFolder", IO.Path.GetDirectoryName(path)})
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType().Name = "DialogForm" And f.Visible Then
+                                       t.Stop()
+                                       For Each c As Control In f.Controls
+                                           If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList Then c.Text = path
+                                       Next
+                                       CType(f.AcceptButton, IButtonControl).PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
     ''' <summary>Answers the next modal dialog (a MsgBox) with result, from a timer.</summary>
     Function Answer(ByVal result As DialogResult) As Timer
         Dim t As New Timer With {.Interval = 50}

@@ -39,15 +39,16 @@ Public Class SelectColorBox
         Try
             With e.Graphics
                 'Make Border of Form
-                Dim borderPen As New Pen(Color.FromArgb(255, 5, 5, 255), 2)
-                .DrawArc(borderPen, 0, 0, Arc, Arc, 180, 90)
-                .DrawLine(borderPen, 0, 0, Me.Width, 0)
-                .DrawArc(borderPen, Me.Width - Arc, 0, Arc, Arc, 270, 90)
-                .DrawLine(borderPen, Me.Width, 0, Me.Width, Me.Height)
-                .DrawArc(borderPen, Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
-                .DrawLine(borderPen, Me.Width, Me.Height, 0, Me.Height)
-                .DrawArc(borderPen, 0, Me.Height - Arc, Arc, Arc, 90, 90)
-                .DrawLine(borderPen, 0, Me.Height, 0, 0)
+                Using borderPen As New Pen(Color.FromArgb(255, 5, 5, 255), 2)
+                    .DrawArc(borderPen, 0, 0, Arc, Arc, 180, 90)
+                    .DrawLine(borderPen, 0, 0, Me.Width, 0)
+                    .DrawArc(borderPen, Me.Width - Arc, 0, Arc, Arc, 270, 90)
+                    .DrawLine(borderPen, Me.Width, 0, Me.Width, Me.Height)
+                    .DrawArc(borderPen, Me.Width - Arc, Me.Height - Arc, Arc, Arc, 0, 90)
+                    .DrawLine(borderPen, Me.Width, Me.Height, 0, Me.Height)
+                    .DrawArc(borderPen, 0, Me.Height - Arc, Arc, Arc, 90, 90)
+                    .DrawLine(borderPen, 0, Me.Height, 0, 0)
+                End Using
             End With
         Catch ex As Exception
 
@@ -67,7 +68,11 @@ Public Class SelectColorBox
     ''' Rebuild the clip region so the round corners follow the new size.
     ''' </summary>
     Private Sub SelectColorBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
-        Me.Region = New Region(SetInitialFormShape())
+        Dim OldRegion As Region = Me.Region
+        Using FormShape As Drawing2D.GraphicsPath = SetInitialFormShape()
+            Me.Region = New Region(FormShape)
+        End Using
+        If OldRegion IsNot Nothing Then OldRegion.Dispose()
         Me.Invalidate()
     End Sub
 End Class

@@ -17,8 +17,8 @@ Partial Class CaptureImageBox
     Friend WithEvents SelectToolBox As SelectToolBox
     Friend WithEvents lblStartCaptureRemind As System.Windows.Forms.Label
     Friend WithEvents TimerFormLoaded As System.Windows.Forms.Timer
-    Friend WithEvents picZoonView As System.Windows.Forms.PictureBox
-    Friend WithEvents lblZoonView As System.Windows.Forms.Label
+    Friend WithEvents picZoomView As System.Windows.Forms.PictureBox
+    Friend WithEvents lblZoomView As System.Windows.Forms.Label
     Friend WithEvents txtDrawText As System.Windows.Forms.TextBox
     Friend WithEvents btnDrawTextOk As System.Windows.Forms.Button
     Private components As System.ComponentModel.IContainer
@@ -31,14 +31,14 @@ Partial Class CaptureImageBox
         Me.lblStartCaptureRemind = New System.Windows.Forms.Label
         Me.PictureBoxImage = New System.Windows.Forms.PictureBox
         Me.TimerFormLoaded = New System.Windows.Forms.Timer(Me.components)
-        Me.picZoonView = New System.Windows.Forms.PictureBox
-        Me.lblZoonView = New System.Windows.Forms.Label
+        Me.picZoomView = New System.Windows.Forms.PictureBox
+        Me.lblZoomView = New System.Windows.Forms.Label
         Me.txtDrawText = New System.Windows.Forms.TextBox
         Me.btnDrawTextOk = New System.Windows.Forms.Button
         Me.SelectToolBox = New SelectToolBox
         Me.SelectColorBox = New SelectColorBox
         CType(Me.PictureBoxImage, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.picZoonView, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picZoomView, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'lblStartCaptureRemind
@@ -63,27 +63,27 @@ Partial Class CaptureImageBox
         Me.PictureBoxImage.TabIndex = 0
         Me.PictureBoxImage.TabStop = False
         '
-        'picZoonView
+        'picZoomView
         '
-        Me.picZoonView.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.picZoonView.Location = New System.Drawing.Point(189, 12)
-        Me.picZoonView.Name = "picZoonView"
-        Me.picZoonView.Size = New System.Drawing.Size(91, 72)
-        Me.picZoonView.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.picZoonView.TabIndex = 5
-        Me.picZoonView.TabStop = False
-        Me.picZoonView.Visible = False
+        Me.picZoomView.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.picZoomView.Location = New System.Drawing.Point(189, 12)
+        Me.picZoomView.Name = "picZoomView"
+        Me.picZoomView.Size = New System.Drawing.Size(91, 72)
+        Me.picZoomView.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.picZoomView.TabIndex = 5
+        Me.picZoomView.TabStop = False
+        Me.picZoomView.Visible = False
         '
-        'lblZoonView
+        'lblZoomView
         '
-        Me.lblZoonView.AutoSize = True
-        Me.lblZoonView.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.lblZoonView.Location = New System.Drawing.Point(191, 14)
-        Me.lblZoonView.Name = "lblZoonView"
-        Me.lblZoonView.Size = New System.Drawing.Size(15, 15)
-        Me.lblZoonView.TabIndex = 6
-        Me.lblZoonView.Text = "  "
-        Me.lblZoonView.Visible = False
+        Me.lblZoomView.AutoSize = True
+        Me.lblZoomView.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblZoomView.Location = New System.Drawing.Point(191, 14)
+        Me.lblZoomView.Name = "lblZoomView"
+        Me.lblZoomView.Size = New System.Drawing.Size(15, 15)
+        Me.lblZoomView.TabIndex = 6
+        Me.lblZoomView.Text = "  "
+        Me.lblZoomView.Visible = False
         '
         'txtDrawText
         '
@@ -139,8 +139,8 @@ Partial Class CaptureImageBox
         Me.ClientSize = New System.Drawing.Size(366, 279)
         Me.Controls.Add(Me.btnDrawTextOk)
         Me.Controls.Add(Me.txtDrawText)
-        Me.Controls.Add(Me.lblZoonView)
-        Me.Controls.Add(Me.picZoonView)
+        Me.Controls.Add(Me.lblZoomView)
+        Me.Controls.Add(Me.picZoomView)
         Me.Controls.Add(Me.lblStartCaptureRemind)
         Me.Controls.Add(Me.SelectToolBox)
         Me.Controls.Add(Me.SelectColorBox)
@@ -153,7 +153,7 @@ Partial Class CaptureImageBox
         Me.Text = "ImageCapturing"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         CType(Me.PictureBoxImage, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.picZoonView, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picZoomView, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

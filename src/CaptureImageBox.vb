@@ -46,7 +46,7 @@ Partial Public Class CaptureImageBox
     ''' </summary>
     Public WriteOnly Property BoxImage() As Image
         Set(ByVal value As Image)
-            PrimitiveImage = CType(value, Image)
+            PrimitiveImage = value
             CaptureImageTemp = New Bitmap(value)
             PictureBoxImage.Image = value
         End Set
@@ -109,9 +109,9 @@ Partial Public Class CaptureImageBox
             ' row, tints the whole working copy in one stroke. For a 1920x1080 image, a 1080-pixel
             ' pen runs along y = 540 from x = 0 to 1920. PrimitiveImage keeps the untinted pixels.
             Capture_Pen.Dispose()
-            Capture_Pen = New Pen(Color.FromArgb(100, _ColorStyle.R, _ColorStyle.G, _ColorStyle.B), CInt(CaptureImageTemp.Height))
+            Capture_Pen = New Pen(Color.FromArgb(100, _ColorStyle.R, _ColorStyle.G, _ColorStyle.B), CaptureImageTemp.Height)
             Dim _graphics As Graphics = Graphics.FromImage(CaptureImageTemp)
-            _graphics.DrawLine(Capture_Pen, 0, CInt(CaptureImageTemp.Height / 2), CInt(CaptureImageTemp.Width), CInt(CaptureImageTemp.Height / 2))
+            _graphics.DrawLine(Capture_Pen, 0, CInt(CaptureImageTemp.Height / 2), CaptureImageTemp.Width, CInt(CaptureImageTemp.Height / 2))
             PictureBoxImage.Image = CaptureImageTemp
             ' Restores the 2-pixel outline pen after the tint. Its width sets the outline in Paint
             ' and the inset of the text area.
@@ -133,7 +133,7 @@ Partial Public Class CaptureImageBox
     ''' Whenever another window is activated, the form takes back top-most status and focus, so it
     ''' stays in front until it closes.
     ''' </summary>
-    Private Sub CaptureImageBox_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+    Private Sub CaptureImageBox_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         TopMost = True
         Activate()
     End Sub
@@ -157,14 +157,9 @@ Partial Public Class CaptureImageBox
 
     Private Sub PictureBoxImage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxImage.Paint
         If CaptureDoneFlag Then
-            Dim rectTemp As Rectangle
-            rectTemp = New Rectangle(0, 0, Me.Width, CaptureDestRect.Y - CInt(Capture_Pen.Width / 2))
             e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
-            rectTemp = New Rectangle(0, 0, CaptureDestRect.X - CInt(Capture_Pen.Width / 2), Me.Height)
             e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
-            rectTemp = New Rectangle(0, CaptureDestRect.Y + CaptureDestRect.Height, CaptureDestRect.X - CInt(Capture_Pen.Width / 2), Me.Height - CaptureDestRect.Height)
             e.Graphics.DrawImage(CaptureImageTemp, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
-            rectTemp = New Rectangle(CaptureDestRect.X + CaptureDestRect.Width, 0, Me.Width - CaptureDestRect.X - CaptureDestRect.Width, Me.Height)
             ' The untinted original drawn into the selection makes the chosen area stand out
             ' against the dimmed rest.
             e.Graphics.DrawImage(PrimitiveImage, CaptureDestRect, CaptureDestRect, GraphicsUnit.Pixel)
@@ -275,21 +270,21 @@ Partial Public Class CaptureImageBox
         If CaptureStartFlag Then
             CaptureDestRect = New Rectangle(Math.Min(CaptureStartPosition.X, e.X), Math.Min(CaptureStartPosition.Y, e.Y), _
                                             Math.Abs(e.X - CaptureStartPosition.X), Math.Abs(e.Y - CaptureStartPosition.Y))
-            Dim _Zoom As New Bitmap(picZoonView.Width \ 4, picZoonView.Height \ 4)
+            Dim _Zoom As New Bitmap(picZoomView.Width \ 4, picZoomView.Height \ 4)
             Dim _graphics As Graphics = Graphics.FromImage(_Zoom)
             _graphics.DrawImage(PrimitiveImage, New Rectangle(New Point, _Zoom.Size), _
                                 New Rectangle(e.X - _Zoom.Width \ 2, e.Y - _Zoom.Height \ 2, _Zoom.Width, _Zoom.Height), GraphicsUnit.Pixel)
             _graphics.Dispose()
-            If picZoonView.Image IsNot Nothing Then
-                picZoonView.Image.Dispose()
+            If picZoomView.Image IsNot Nothing Then
+                picZoomView.Image.Dispose()
             End If
-            picZoonView.Image = _Zoom
-            picZoonView.Location = New Point(If(e.X < CaptureStartPosition.X, e.X - 16 - picZoonView.Width, e.X + 16), _
-                                             If(e.Y < CaptureStartPosition.Y, e.Y - 16 - picZoonView.Height, e.Y + 16))
-            lblZoonView.Location = New Point(picZoonView.Location.X + 2, picZoonView.Location.Y + 2)
-            lblZoonView.Text = CaptureDestRect.Width & "x" & CaptureDestRect.Height
-            picZoonView.Visible = True
-            lblZoonView.Visible = True
+            picZoomView.Image = _Zoom
+            picZoomView.Location = New Point(If(e.X < CaptureStartPosition.X, e.X - 16 - picZoomView.Width, e.X + 16), _
+                                             If(e.Y < CaptureStartPosition.Y, e.Y - 16 - picZoomView.Height, e.Y + 16))
+            lblZoomView.Location = New Point(picZoomView.Location.X + 2, picZoomView.Location.Y + 2)
+            lblZoomView.Text = CaptureDestRect.Width & "x" & CaptureDestRect.Height
+            picZoomView.Visible = True
+            lblZoomView.Visible = True
             Dim _RectTemp As Rectangle = Rectangle.Inflate(CaptureLastDestRect, CInt(Capture_Pen.Width), CInt(Capture_Pen.Width))
             _RectTemp.Intersect(New Rectangle(New Point, CaptureImageTemp.Size))
             Capture_G.DrawImage(CaptureImageTemp, _RectTemp, _RectTemp, GraphicsUnit.Pixel)
@@ -346,8 +341,8 @@ Partial Public Class CaptureImageBox
             CaptureDoneFlag = CaptureDestRect.Width > 0 And CaptureDestRect.Height > 0
             CaptureStartPosition = e.Location
             CaptureStartFlag = False
-            picZoonView.Visible = False
-            lblZoonView.Visible = False
+            picZoomView.Visible = False
+            lblZoomView.Visible = False
             ' The zoom view moving away during the drag may have repainted parts of the selection
             ' tinted; Paint now redraws the whole selection and its outline.
             PictureBoxImage.Invalidate(Rectangle.Inflate(CaptureDestRect, CInt(Capture_Pen.Width), CInt(Capture_Pen.Width)))

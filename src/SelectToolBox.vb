@@ -18,16 +18,16 @@ Public Class SelectToolBox
     End Property
     Private Sub SelectToolBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = _BoxBackColor
-        Dim iPoint As System.Drawing.Drawing2D.GraphicsPath = SetInitialFormShape()
-        If Not iPoint Is Nothing Then
-            Me.Region = New Region(iPoint)
-            iPoint.Dispose()
+        Dim FormShape As System.Drawing.Drawing2D.GraphicsPath = SetInitialFormShape()
+        If Not FormShape Is Nothing Then
+            Me.Region = New Region(FormShape)
+            FormShape.Dispose()
             Me.Invalidate()
         End If
 
     End Sub
 
-    Private Sub SelectColorBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub SelectToolBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Any exception while painting the border is ignored.
         Try
             With e.Graphics
@@ -81,7 +81,7 @@ Public Class SelectToolBox
     ''' <summary>
     ''' Rebuild the clip region so the round corners follow the new size.
     ''' </summary>
-    Private Sub SelectColorBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub SelectToolBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         Dim OldRegion As Region = Me.Region
         Using FormShape As GraphicsPath = SetInitialFormShape()
             Me.Region = New Region(FormShape)

@@ -233,13 +233,13 @@ Public Class frmInhertirs
 
             ' Each button rectangle is inset 2 px on every side. A 25 px button at x 325 gives the
             ' rectangle (327, 2, 21, 21).
-            Dim ButtomCloseRect As Rectangle = New Rectangle(btnFormClose.Location.X + 2, btnFormClose.Location.Y + 2, btnFormClose.Width - 4, btnFormClose.Height - 4)
-            FormShape.AddRectangle(ButtomCloseRect)
-            Dim ButtomNormalRect As Rectangle = New Rectangle(btnFormNormal.Location.X + 2, btnFormNormal.Location.Y + 2, btnFormNormal.Width - 4, btnFormNormal.Height - 4)
-            FormShape.AddRectangle(ButtomNormalRect)
+            Dim ButtonCloseRect As Rectangle = New Rectangle(btnFormClose.Location.X + 2, btnFormClose.Location.Y + 2, btnFormClose.Width - 4, btnFormClose.Height - 4)
+            FormShape.AddRectangle(ButtonCloseRect)
+            Dim ButtonNormalRect As Rectangle = New Rectangle(btnFormNormal.Location.X + 2, btnFormNormal.Location.Y + 2, btnFormNormal.Width - 4, btnFormNormal.Height - 4)
+            FormShape.AddRectangle(ButtonNormalRect)
 
-            Dim ButtomMinRect As Rectangle = New Rectangle(btnFormMin.Location.X + 2, btnFormMin.Location.Y + 2, btnFormMin.Width - 4, btnFormMin.Height - 4)
-            FormShape.AddRectangle(ButtomMinRect)
+            Dim ButtonMinRect As Rectangle = New Rectangle(btnFormMin.Location.X + 2, btnFormMin.Location.Y + 2, btnFormMin.Width - 4, btnFormMin.Height - 4)
+            FormShape.AddRectangle(ButtonMinRect)
 
 
             FormShape.AddArc(0, Font_Line, Arc, Arc, 180, 90)
@@ -345,14 +345,14 @@ Public Class frmInhertirs
     ''' Dragging by the icon starts here: remember the press point inside the icon and the window
     ''' position.
     ''' </summary>
-    Private Sub frmChar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseDown
+    Private Sub picTitleImage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseDown
         FormMovePoint.X = e.X
         FormMovePoint.Y = e.Y
         FormMoveLocation.X = Location.X
         FormMoveLocation.Y = Location.Y
         FormMoveFlag = True
     End Sub
-    Private Sub frmChar_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseMove
+    Private Sub picTitleImage_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseMove
         Try
             ' Dragging is ignored unless the window is in the Normal state. Mouse coordinates are
             ' relative to the icon, which moves with the window, so each event's offset from the
@@ -374,7 +374,7 @@ Public Class frmInhertirs
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub frmChar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseUp
+    Private Sub picTitleImage_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTitleImage.MouseUp
         FormMoveFlag = False
     End Sub
 

@@ -33,12 +33,12 @@ Public Class frmMessageBox
     Set(ByVal value As String)
       _Message = value
 
-      Dim i As Drawing2D.GraphicsPath
-      i = SetInitialFormShape()
-      If i IsNot Nothing Then
+      Dim gp As Drawing2D.GraphicsPath
+      gp = SetInitialFormShape()
+      If gp IsNot Nothing Then
         Dim OldRegion As Region = Me.Region
-        Me.Region = New Region(i)
-        i.Dispose()
+        Me.Region = New Region(gp)
+        gp.Dispose()
         If OldRegion IsNot Nothing Then OldRegion.Dispose()
         Me.Invalidate()
       End If
@@ -74,12 +74,12 @@ Public Class frmMessageBox
   Public Overridable Function SetInitialFormShape() As Drawing2D.GraphicsPath
     Try
       '生成或设置异形窗体的路径，注意：仅有路径，并没有被使用
-      Dim Brush As New Drawing2D.GraphicsPath
+      Dim FormShape As New Drawing2D.GraphicsPath
 
       ' Style 1 is bold, and the text starts at the form's top-left, so only glyph pixels stay
       ' visible and clickable. A Font falls back to the default family where 宋体 is not installed.
       Using TextFont As New Font("宋体", _TextSize)
-        With Brush
+        With FormShape
           '可以加文字
           '文字的区域（此处的文字将被做成异型窗体）
           '第四个参数为文字的大小
@@ -89,7 +89,7 @@ Public Class frmMessageBox
         End With
       End Using
 
-      Return Brush
+      Return FormShape
 
     Catch ex As Exception
       ' Callers treat Nothing as "keep the current Region", so a failed path leaves the old shape
@@ -101,7 +101,7 @@ Public Class frmMessageBox
 #End Region
 
 #Region "----异型窗体改变大小---"
-  Private Sub SelectColorBox_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
+  Private Sub frmMessageBox_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
     '当设置为异型窗体时，务必要做以下的两步动作
     '第一步，把路径加入到Region中
     '第二步，重新刷新窗体，Invalidate

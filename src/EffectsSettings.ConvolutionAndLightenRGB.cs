@@ -96,10 +96,10 @@ namespace CaptureScreen
                     // as "1    2    1", "2    4    2", "1    2    1", "", "16", "0". Values go
                     // through int.Parse so the text written is the normalised number, not the raw
                     // box text.
-                    string strTemp = int.Parse(textBox_matrixTL_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixTM_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixTR_CE.Text.ToString()) + "\r\n" +
-                        int.Parse(textBox_matrixML_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixPixel_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixMR_CE.Text.ToString()) + "\r\n" +
-                        int.Parse(textBox_matrixBL_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixBM_CE.Text.ToString()) + "    " + int.Parse(textBox_matrixBR_CE.Text.ToString()) + "\r\n\r\n" +
-                        int.Parse(textBox_convFactor_CE.Text.ToString()) + "\r\n" + int.Parse(textBox_convOffset_CE.Text.ToString());
+                    string strTemp = int.Parse(textBox_matrixTL_CE.Text) + "    " + int.Parse(textBox_matrixTM_CE.Text) + "    " + int.Parse(textBox_matrixTR_CE.Text) + "\r\n" +
+                        int.Parse(textBox_matrixML_CE.Text) + "    " + int.Parse(textBox_matrixPixel_CE.Text) + "    " + int.Parse(textBox_matrixMR_CE.Text) + "\r\n" +
+                        int.Parse(textBox_matrixBL_CE.Text) + "    " + int.Parse(textBox_matrixBM_CE.Text) + "    " + int.Parse(textBox_matrixBR_CE.Text) + "\r\n\r\n" +
+                        int.Parse(textBox_convFactor_CE.Text) + "\r\n" + int.Parse(textBox_convOffset_CE.Text);
 
                     // The writer is disposed by the using block, so the file is closed even if
                     // Write throws. That exception then reaches the catch below.
@@ -143,9 +143,8 @@ namespace CaptureScreen
             {
                 try
                 {
-                    // Any read or parse problem, including a file with fewer lines than expected,
-                    // ends in the catch below. In that case the boxes keep whatever was already
-                    // filled in before the failure.
+                    // A file with fewer than three matrix lines ends in the catch below, and the
+                    // boxes keep whatever was already filled in before the failure.
                     using (StreamReader myStream = new StreamReader(openFileDialog1.FileName))
                     {
                         string[] splitted = null;
@@ -203,7 +202,7 @@ namespace CaptureScreen
 
                         // This read skips the blank separator line that Save writes between the
                         // matrix and the factor.
-                        strTemp = myStream.ReadLine();
+                        myStream.ReadLine();
 
                         strTemp = myStream.ReadLine();
                         // An empty factor or offset line leaves the existing box text unchanged.

@@ -197,8 +197,8 @@ namespace CaptureScreen
           private System.Windows.Forms.Button button_Load_CE;
           private System.Windows.Forms.Button button_Save_CE;
           /// <summary>
-          /// Because both file dialogs are kept as fields, the FileName from the last selection
-          /// stays on the instance and shows up again on the next ShowDialog call.
+          /// Both file dialogs are kept as fields; Save sets FileName from strFileName and Load
+          /// clears it before each ShowDialog call.
           /// </summary>
           private System.Windows.Forms.SaveFileDialog saveFileDialog1;
           private System.Windows.Forms.OpenFileDialog openFileDialog1;

@@ -18,7 +18,7 @@ namespace CaptureScreen
             // argument is used.
             string prm_selectedFile = "";            
             if (args.Length>0) {
-                prm_selectedFile = Convert.ToString(args[0]);
+                prm_selectedFile = args[0];
             }      
 		Application.EnableVisualStyles();
 		Application.SetCompatibleTextRenderingDefault(false);
@@ -45,7 +45,7 @@ namespace CaptureScreen
 						{										
 							h = i.Height;
 							w = i.Width;												
-							picScreen.Image = (System.Drawing.Image)i;												
+							picScreen.Image = i;												
 							picScreen.SizeMode = PictureBoxSizeMode.Normal;
 							
 							if (menu_Transparent.Checked == false) 							
@@ -107,7 +107,7 @@ namespace CaptureScreen
  				
 					if (i.Height > h_desk-40 || i.Width > w_desk-8) {
 						// Image is too big larger than the screen
-						double aspect_ratio = (double) i.Height / (double) i.Width;
+						double aspect_ratio = (double) i.Height / i.Width;
 						if (i.Height > i.Width) {  
 							// For a tall image the height is fixed and the width is derived. A
 							// ratio of 1.5 with a height of 1030 gives a width of 686.
@@ -184,7 +184,7 @@ namespace CaptureScreen
 		      	DeleteDC(p3);
 		      	ReleaseDC(p1,p2);	
 			    
-			    picScreen.Image = (Image)bmp;
+			    picScreen.Image = bmp;
             } catch { }
             finally {
             	// One capture per request. Turning the timer off here, even after a failure, stops
@@ -618,7 +618,7 @@ namespace CaptureScreen
 				col_redo.Clear();
 				// None returns to the captured or loaded bitmap and discards all undo and redo
 				// history.
-				picScreen.Image = (Image)bmp;
+				picScreen.Image = bmp;
 
 			} catch { }  	
 		}
@@ -699,7 +699,7 @@ namespace CaptureScreen
 		    
 		    if (bp!=null) {				
 		    	// write to picturebox
-				picScreen.Image = (Image)bp;
+				picScreen.Image = bp;
 				
 				if (menu_Show_Size.Checked) {
 				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
@@ -767,7 +767,7 @@ namespace CaptureScreen
 		    
 		    if (bp!=null) {				
 		    	// write to picturebox
-				picScreen.Image = (Image)bp;
+				picScreen.Image = bp;
 				
 				if (menu_Show_Size.Checked) {
 				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
@@ -791,7 +791,7 @@ namespace CaptureScreen
 	 				// Undo moves the shown image onto the redo list and shows the last undo entry.
 	 				// Both lists act as stacks whose top is the last element.
 	 				col_redo.Add((Bitmap)picScreen.Image);	  
-	  				picScreen.Image = (Image)col_undo[count-1];
+	  				picScreen.Image = col_undo[count-1];
 	  				col_undo.RemoveAt(count - 1); 
 				}	  					
 			} catch { } 
@@ -811,7 +811,7 @@ namespace CaptureScreen
    					// Mirror of undo: the shown image goes back onto the undo list before the last
    					// redo entry is shown.
    					col_undo.Add((Bitmap)picScreen.Image);	
-    				picScreen.Image = (Image)col_redo[count - 1];
+    				picScreen.Image = col_redo[count - 1];
     				col_redo.RemoveAt(count - 1); 	
 				}		  					
 			} catch { } 
@@ -876,7 +876,7 @@ namespace CaptureScreen
 		    
 		    if (bp!=null) {				
 		    	// write to picturebox
-				picScreen.Image = (Image)bp;
+				picScreen.Image = bp;
 				
 				if (menu_Show_Size.Checked) {
 				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
@@ -942,7 +942,7 @@ namespace CaptureScreen
 		    
 		    if (bp!=null) {				
 		    	// write to picturebox
-				picScreen.Image = (Image)bp;
+				picScreen.Image = bp;
 				
 				if (menu_Show_Size.Checked) {
 				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;
@@ -1017,7 +1017,7 @@ namespace CaptureScreen
 		    
 		    if (bp!=null) {				
 		    	// write to picturebox
-				picScreen.Image = (Image)bp;
+				picScreen.Image = bp;
 				
 				if (menu_Show_Size.Checked) {
 				  	this.Text = w.ToString() + " x " + h.ToString() + " - " + string_Text;

@@ -11,8 +11,8 @@ namespace CaptureScreen
 {
 	/// <summary>
 	/// Dialog that scales MainForm.bp by a free width and height or by the ratio ratio1:ratio2,
-	/// previews the result and saves it to a file. Settings go back to MainForm only when Save is
-	/// used.
+	/// previews the result and saves it to a file. Save writes the settings back to MainForm; the
+	/// constructor may already cap MainForm.ratio1.
 	/// </summary>
 	public class Thumb : System.Windows.Forms.Form
 	{
@@ -103,12 +103,12 @@ namespace CaptureScreen
 			{
 				// Example: 400 x 300 at 1:4 gives 100 x 75. A result that rounds to 0, such as
 				// width 1 at 1:100, is raised to 1 pixel.
-				int w = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+				int w = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 				if (w == 0)
 				{
 					w = 1;
 				}
-				int h = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+				int h = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 				if (h == 0)
 				{
 					h = 1;
@@ -172,12 +172,12 @@ namespace CaptureScreen
 				MainForm.free = false;
 				MainForm.ratio1 = ratio1;
 				MainForm.ratio2 = ratio2;
-				newWidth = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+				newWidth = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 				if (newWidth == 0)
 				{
 					newWidth = 1;
 				}
-				newHeight = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+				newHeight = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 				if (newHeight == 0)
 				{
 					newHeight = 1;
@@ -392,12 +392,12 @@ namespace CaptureScreen
 				textBox_Width.Enabled = false;
 				textBox_Ratio1.Enabled = true;
 				textBox_Ratio2.Enabled = true;
-				int w = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+				int w = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 				if (w == 0)
 				{
 					w = 1;
 				}
-				int h = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+				int h = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 				if (h == 0)
 				{
 					h = 1;
@@ -431,12 +431,12 @@ namespace CaptureScreen
 					{
 						ratio1 = i;
 						errorProvider1.SetError (textBox_Ratio1, "");
-						int w = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+						int w = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 						if (w == 0)
 						{
 							w = 1;
 						}
-						int h = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+						int h = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 						if (h == 0)
 						{
 							h = 1;
@@ -454,12 +454,12 @@ namespace CaptureScreen
 					{
 						ratio1 = i;
 						errorProvider1.SetError (textBox_Ratio1, "");
-						int w = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+						int w = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 						if (w == 0)
 						{
 							w = 1;
 						}
-						int h = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+						int h = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 						if (h == 0)
 						{
 							h = 1;
@@ -487,12 +487,12 @@ namespace CaptureScreen
 				{
 					ratio2 = i;
 					errorProvider1.SetError (textBox_Ratio2, "");
-					int w = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+					int w = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 					if (w == 0)
 					{
 						w = 1;
 					}
-					int h = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+					int h = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 					if (h == 0)
 					{
 						h = 1;
@@ -519,12 +519,12 @@ namespace CaptureScreen
 			}
 			else
 			{
-				newWidth = (int)Math.Round((Double)((MainForm.bp.Width * ratio1) / (Double)ratio2));
+				newWidth = (int)Math.Round((MainForm.bp.Width * ratio1) / (Double)ratio2);
 				if (newWidth == 0)
 				{
 					newWidth = 1;
 				}
-				newHeight = (int)Math.Round((Double)((MainForm.bp.Height * ratio1) / (Double)ratio2));
+				newHeight = (int)Math.Round((MainForm.bp.Height * ratio1) / (Double)ratio2);
 				if (newHeight == 0)
 				{
 					newHeight = 1;
@@ -548,7 +548,7 @@ namespace CaptureScreen
 				else
 				{
 					Image.GetThumbnailImageAbort callback = new Image.GetThumbnailImageAbort(ThumbnailCallback);					
-					pictureBox1.Image = (Bitmap) MainForm.bp.GetThumbnailImage(newWidth, newHeight, callback, new IntPtr());
+					pictureBox1.Image = MainForm.bp.GetThumbnailImage(newWidth, newHeight, callback, new IntPtr());
 				}
 				if (old != null) old.Dispose();
 			}

@@ -35,7 +35,7 @@ namespace CaptureScreen
 			//To retrieve settings
 			tabControl1.SelectedIndex = MainForm.tab_index;
 
-			//Selective ground
+			//Selective GrayScale
 			pictureBox2_SG.Image = pictureBox1_SG.Image;
 			// The boxes are filled from the stored values, so the dialog opens showing what is
 			// currently in effect. Their Validated handlers have not run yet, so no error icons
@@ -356,16 +356,15 @@ namespace CaptureScreen
 				// normally Width * 4, so it is usually 0; for example, a width of 100 gives a
 				// stride of 400 and an offset of 0.
 				int nOffset = stride - (imagebmp.Width * 4);
-				// Despite its name, nWidth is the byte count of the whole locked area, stride
-				// times height. For example, 400 * 50 = 20000 bytes. Both copies move exactly this
-				// many bytes.
-				int nWidth = stride * imagebmp.Height;
+				// totalBytes is the byte count of the whole locked area, stride times height. For
+				// example, 400 * 50 = 20000 bytes. Both copies move exactly this many bytes.
+				int totalBytes = stride * imagebmp.Height;
 
 				//Declare an array to hold the bytes of the bitmap. 
-				byte[] pixelBuffer = new byte[nWidth];
+				byte[] pixelBuffer = new byte[totalBytes];
 
 				//Copy the RGB values into the array.
-				System.Runtime.InteropServices.Marshal.Copy(scan0, pixelBuffer, 0, nWidth);
+				System.Runtime.InteropServices.Marshal.Copy(scan0, pixelBuffer, 0, totalBytes);
 
 				//Read all pixel
 				int current_pixel = 0;
@@ -418,14 +417,14 @@ namespace CaptureScreen
 				}
 
 				//Copy the RGB values back to the bitmap 
-				System.Runtime.InteropServices.Marshal.Copy( pixelBuffer, 0, scan0, nWidth);
+				System.Runtime.InteropServices.Marshal.Copy( pixelBuffer, 0, scan0, totalBytes);
 
 				// UnLock Bits
 				imagebmp.UnlockBits( bmpData );
 
 				//Update image
 				if (pictureBox2_SG.Image != pictureBox1_SG.Image) pictureBox2_SG.Image.Dispose();
-				pictureBox2_SG.Image = (Image)imagebmp;
+				pictureBox2_SG.Image = imagebmp;
 			}
 			catch{}
 		}

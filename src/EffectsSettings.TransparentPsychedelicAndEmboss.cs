@@ -55,7 +55,6 @@ namespace CaptureScreen
                 // Stride can be larger than Width * 4 because rows may be padded. Row offsets use
                 // the stride, so padding bytes are never read as pixels.
                 int widthInBytes = bitmapData.Stride;
-                int paddingWidth = widthInBytes - (bitmap.Width * 4);
                 // Example: a 101-pixel-wide, 50-row image with a 404-byte stride gives 404 * 50 =
                 // 20200 bytes. The whole locked buffer, padding included, is copied out and back.
                 int totalBytes = widthInBytes * bitmap.Height;
@@ -65,8 +64,6 @@ namespace CaptureScreen
                 Marshal.Copy(iptr, pixelBufferArr, 0, totalBytes);
 
                 {
-                    x = 0;
-                    y = 0;
                     int R1 = 0, G1 = 0, B1 = 0;
                     Color color1;
 
@@ -349,7 +346,6 @@ namespace CaptureScreen
                 IntPtr iptr = bitmapData.Scan0;
 
                 int widthInBytes = bitmapData.Stride;
-                int paddingWidth = widthInBytes - (bitmap.Width * 4);
                 int totalBytes = widthInBytes * bitmap.Height;
 
                 byte[] pixelBufferArr = new byte[totalBytes];
@@ -500,7 +496,6 @@ namespace CaptureScreen
                 IntPtr iptr = bitmapData.Scan0;
 
                 int widthInBytes = bitmapData.Stride;
-                int paddingWidth = widthInBytes - (bitmap.Width * 4);
                 int totalBytes = widthInBytes * bitmap.Height;
 
                 byte[] pixelBufferArr = new byte[totalBytes];
@@ -638,7 +633,6 @@ namespace CaptureScreen
                 IntPtr iptr = bitmapData.Scan0;
 
                 int widthInBytes = bitmapData.Stride;
-                int paddingWidth = widthInBytes - (bitmap.Width * 4);
                 int totalBytes = widthInBytes * bitmap.Height;
 
                 byte[] pixelBufferArr = new byte[totalBytes];

@@ -34,16 +34,16 @@ namespace CaptureScreen {
 				IntPtr ptr = bmpData.Scan0;
 			
 				//Put the byte array
-				int line = bmpData.Stride;
+				int stride = bmpData.Stride;
 
 				// Stride can be larger than Width * 4 because rows may be padded. The loops skip
-				// this many bytes at the end of each row so that nsum stays on the first pixel of
+				// this many bytes at the end of each row so that index stays on the first pixel of
 				// the next row.
-				int pixelbyte = line - (bp.Width * 4);
+				int offset = stride - (bp.Width * 4);
 			
 				// The buffer covers every row, padding included, so it can be copied back in a
 				// single Marshal.Copy.
-				int bytes = line * bp.Height;
+				int bytes = stride * bp.Height;
 
 				byte[] argbValues = new byte[bytes];
 				System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -60,7 +60,7 @@ namespace CaptureScreen {
 			    int cblue;
 				
 				c = 0;
-				int nsum=0;           
+				int index=0;           
 				
 				for (int y = 0; y < bp.Height; y++){
 					            
@@ -75,9 +75,9 @@ namespace CaptureScreen {
 
 							// Byte offsets inside a pixel: +0 is blue, +1 green, +2 red. The alpha
 							// byte at +3 is left as it is.
-							cblue = argbValues[nsum];
-							cgreen = argbValues[nsum + 1];
-							cred = argbValues[nsum + 2];
+							cblue = argbValues[index];
+							cgreen = argbValues[index + 1];
+							cred = argbValues[index + 2];
 							
 							// Worked example with factor 1.5 and red = 200: 200/255 = 0.784, minus
 							// 0.5 gives 0.284, times 1.5 gives 0.426, plus 0.5 gives 0.926, times
@@ -95,7 +95,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 2] = (byte)c;
+							argbValues[index + 2] = (byte)c;
 							
 							c = cgreen / 255.0;
 							c = (c - 0.5);								
@@ -108,7 +108,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 1] = (byte)c;
+							argbValues[index + 1] = (byte)c;
 							
 							c = cblue / 255.0;
 							c = (c - 0.5);		
@@ -121,14 +121,14 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum] = (byte)c;
+							argbValues[index] = (byte)c;
 						}
 	
 						// Advance to the next pixel whether or not this one was changed, so the
-						// offset stays in step with x.
-						nsum += 4;
+						// index stays in step with x.
+						index += 4;
 					}				
-					nsum += pixelbyte;					
+					index += offset;					
 				}
 	
 				//Release an address of the array
@@ -174,11 +174,11 @@ namespace CaptureScreen {
 				IntPtr ptr = bmpData.Scan0;
 			
 				//Put the byte array
-				int line = bmpData.Stride;
+				int stride = bmpData.Stride;
 
-				int pixelbyte = line - (bp.Width * 4);
+				int offset = stride - (bp.Width * 4);
 			
-				int bytes = line * bp.Height;
+				int bytes = stride * bp.Height;
 
 				byte[] argbValues = new byte[bytes];
 				System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -195,7 +195,7 @@ namespace CaptureScreen {
 			    int cblue;
 				
 				c = 0;
-				int nsum=0;                
+				int index=0;                
 				
 				for (int y = 0; y < bp.Height; y++){
 					            
@@ -205,9 +205,9 @@ namespace CaptureScreen {
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(x, y))) {
 							
-							cblue = argbValues[nsum];
-							cgreen = argbValues[nsum + 1];
-							cred = argbValues[nsum + 2];
+							cblue = argbValues[index];
+							cgreen = argbValues[index + 1];
+							cred = argbValues[index + 2];
 							
 							c = cred / 255.0;
 							c = (c - 0.5);								
@@ -220,7 +220,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 2] = (byte)c;
+							argbValues[index + 2] = (byte)c;
 
 							c = cgreen / 255.0;
 							c = (c - 0.5);								
@@ -233,7 +233,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 1] = (byte)c;
+							argbValues[index + 1] = (byte)c;
 							
 							c = cblue / 255.0;
 							c = (c - 0.5);		
@@ -246,12 +246,12 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum] = (byte)c;
+							argbValues[index] = (byte)c;
 						}
 	
-						nsum += 4;
+						index += 4;
 					}				
-					nsum += pixelbyte;					
+					index += offset;					
 				}
 	
 				//Release an address of the array
@@ -382,7 +382,7 @@ namespace CaptureScreen {
 			// TopMost is dropped so the dialog cannot open behind this window. The finally block
 			// restores it on every path, including the early return for a duplicate.
 			TopMost = false;		    	
-			// ok is presumably set by the dialog. The result is used only when ok becomes true.
+			// SetSize sets ok when the user confirms a size; only then is the size applied.
 			ok = false;
 			
 			SetSize setSize = new SetSize();
@@ -488,11 +488,11 @@ namespace CaptureScreen {
 				IntPtr ptr = bmpData.Scan0;
 			
 				//Put the byte array
-				int line = bmpData.Stride;
+				int stride = bmpData.Stride;
 
-				int pixelbyte = line - (bp.Width * 4);
+				int offset = stride - (bp.Width * 4);
 			
-				int bytes = line * bp.Height;
+				int bytes = stride * bp.Height;
 
 				byte[] argbValues = new byte[bytes];
 				System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -505,24 +505,24 @@ namespace CaptureScreen {
 				byte green;
 				byte red;
 
-				int nsum =0;	
+				int index =0;	
 				
 				for (int y = 0; y < bp.Height; y++){				
 					for (int x = 0; x < bp.Width; x++){
 						if (menu_selection.Checked == false
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(x, y))) {
-							blue = argbValues[nsum];
-							green = argbValues[nsum + 1];
-							red = argbValues[nsum + 2];
-							argbValues[nsum] =
-							argbValues[nsum+1] =
-							argbValues[nsum+2] =
+							blue = argbValues[index];
+							green = argbValues[index + 1];
+							red = argbValues[index + 2];
+							argbValues[index] =
+							argbValues[index+1] =
+							argbValues[index+2] =
 							(byte)(0.29900 * red + 0.58700 * green + 0.11400 * blue);
 						}
-						nsum +=4; 
+						index +=4; 
 					}
-					nsum +=pixelbyte;
+					index +=offset;
 				}					
 				
 				// Second pass: contrast_BW_max is used directly as the factor, not divided by 100,
@@ -534,8 +534,8 @@ namespace CaptureScreen {
 			    int cblue;
 				
 				c = 0;
-				// nsum is reset because the second pass walks the buffer from the start again.
-				nsum = 0;
+				// index is reset because the second pass walks the buffer from the start again.
+				index = 0;
 				
 				for (int y = 0; y < bp.Height; y++){
 					            
@@ -544,9 +544,9 @@ namespace CaptureScreen {
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(x, y))) {
 							
-							cblue = argbValues[nsum];
-							cgreen = argbValues[nsum + 1];
-							cred = argbValues[nsum + 2];
+							cblue = argbValues[index];
+							cgreen = argbValues[index + 1];
+							cred = argbValues[index + 2];
 							
 							c = cred / 255.0;
 							c = (c - 0.5);								
@@ -559,7 +559,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 2] = (byte)c;
+							argbValues[index + 2] = (byte)c;
 							
 							c = cgreen / 255.0;
 							c = (c - 0.5);								
@@ -572,7 +572,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 1] = (byte)c;
+							argbValues[index + 1] = (byte)c;
 							
 							c = cblue / 255.0;
 							c = (c - 0.5);		
@@ -585,12 +585,12 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum] = (byte)c;
+							argbValues[index] = (byte)c;
 						}	
 	
-						nsum += 4;
+						index += 4;
 					}				
-					nsum += pixelbyte;					
+					index += offset;					
 				}
 	
 				//Release an address of the array
@@ -647,11 +647,11 @@ namespace CaptureScreen {
 				IntPtr ptr = bmpData.Scan0;
 			
 				//Put the byte array
-				int line = bmpData.Stride;
+				int stride = bmpData.Stride;
 
-				int pixelbyte = line - (bp.Width * 4);
+				int offset = stride - (bp.Width * 4);
 			
-				int bytes = line * bp.Height;
+				int bytes = stride * bp.Height;
 
 				byte[] argbValues = new byte[bytes];
 				System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -662,24 +662,24 @@ namespace CaptureScreen {
 				byte green;
 				byte red;
 
-				int nsum = 0;				
+				int index = 0;				
 				
 				for (int y = 0; y < bp.Height; y++){				
 					for (int x = 0; x < bp.Width; x++){
 						if (menu_selection.Checked == false
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(x, y))) {
-							blue = argbValues[nsum];
-							green = argbValues[nsum + 1];
-							red = argbValues[nsum + 2];
-							argbValues[nsum] =
-							argbValues[nsum+1] =
-							argbValues[nsum+2] =
+							blue = argbValues[index];
+							green = argbValues[index + 1];
+							red = argbValues[index + 2];
+							argbValues[index] =
+							argbValues[index+1] =
+							argbValues[index+2] =
 							(byte)(0.29900 * red + 0.58700 * green + 0.11400 * blue);
 						}
-						nsum +=4; 
+						index +=4; 
 					}
-					nsum +=pixelbyte;
+					index +=offset;
 				}				
 				
 				// The same grey-then-contrast passes as black-and-white, but with
@@ -691,7 +691,7 @@ namespace CaptureScreen {
 			    int cblue;
 				
 				c = 0;				
-				nsum = 0;
+				index = 0;
 				
 				for (int y = 0; y < bp.Height; y++){
 					            
@@ -700,9 +700,9 @@ namespace CaptureScreen {
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(x, y))) {
 							
-							cblue = argbValues[nsum];
-							cgreen = argbValues[nsum + 1];
-							cred = argbValues[nsum + 2];
+							cblue = argbValues[index];
+							cgreen = argbValues[index + 1];
+							cred = argbValues[index + 2];
 							
 							c = cred / 255.0;
 							c = (c - 0.5);							
@@ -715,7 +715,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 2] = (byte)c;
+							argbValues[index + 2] = (byte)c;
 							
 							c = cgreen / 255.0;
 							c = (c - 0.5);								
@@ -728,7 +728,7 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum + 1] = (byte)c;
+							argbValues[index + 1] = (byte)c;
 							
 							c = cblue / 255.0;
 							c = (c - 0.5);		
@@ -741,13 +741,13 @@ namespace CaptureScreen {
 							if (c > 255)
 								c = 255;
 
-							argbValues[nsum] = (byte)c;
+							argbValues[index] = (byte)c;
 							
 							// The grey level is re-read after contrast and decides which pixels
 							// take the chosen colour.
-							blue = argbValues[nsum];
-							green = argbValues[nsum + 1];
-							red = argbValues[nsum + 2];
+							blue = argbValues[index];
+							green = argbValues[index + 1];
+							red = argbValues[index + 2];
 							
 							double gray = 0.299 * red + 0.587 * green + 0.114 * blue;
 							
@@ -756,28 +756,28 @@ namespace CaptureScreen {
 							// < 220. Pixels above the cut-off keep their contrasted grey.
 							if (contrast_UniColor_max < 10){
 								if (gray < 100){
-									argbValues[nsum] = (byte)blue_user;
-									argbValues[nsum + 1] = (byte)green_user;
-									argbValues[nsum + 2] = (byte)red_user;
+									argbValues[index] = (byte)blue_user;
+									argbValues[index + 1] = (byte)green_user;
+									argbValues[index + 2] = (byte)red_user;
 								}
 							} else if (contrast_UniColor_max >= 10 && contrast_UniColor_max < 20){
 								if (gray < 200){
-									argbValues[nsum] = (byte)blue_user;
-									argbValues[nsum + 1] = (byte)green_user;
-									argbValues[nsum + 2] = (byte)red_user;
+									argbValues[index] = (byte)blue_user;
+									argbValues[index + 1] = (byte)green_user;
+									argbValues[index + 2] = (byte)red_user;
 								}
 							} else if (contrast_UniColor_max >= 20 ){
 								if (gray < 220){
-									argbValues[nsum] = (byte)blue_user;
-									argbValues[nsum + 1] = (byte)green_user;
-									argbValues[nsum + 2] = (byte)red_user;
+									argbValues[index] = (byte)blue_user;
+									argbValues[index + 1] = (byte)green_user;
+									argbValues[index + 2] = (byte)red_user;
 								}
 							}
 						}
 	
-						nsum += 4;
+						index += 4;
 					}				
-					nsum += pixelbyte;					
+					index += offset;					
 				}
 					
 				//Release an address of the array
@@ -897,11 +897,11 @@ namespace CaptureScreen {
 					IntPtr ptr = bmpData.Scan0;
 				
 					//Put the byte array
-					int line = bmpData.Stride;
+					int stride = bmpData.Stride;
 
-					int pixelbyte = line - (bp.Width * 4);
+					int offset = stride - (bp.Width * 4);
 				
-					int bytes = line * bp.Height;
+					int bytes = stride * bp.Height;
 
 					byte[] argbValues = new byte[bytes];
 					System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -912,13 +912,13 @@ namespace CaptureScreen {
 					byte green2;
 					byte red2;
 
-					int nsum =0; //Number of sum
+					int index =0;
 
 					for (int j = 0; j < bp.Height; j++){					
 						for (int i = 0; i < bp.Width; i++){ 
-							blue2 = argbValues[nsum];
-							green2 = argbValues[nsum + 1];
-							red2 = argbValues[nsum + 2];
+							blue2 = argbValues[index];
+							green2 = argbValues[index + 1];
+							red2 = argbValues[index + 2];
 							
 							Color c2 = Color.FromArgb(red2, green2, blue2);
 							float h2, s2, b2;
@@ -944,21 +944,21 @@ namespace CaptureScreen {
 								// saturation_SG and brightness_SG are percentages, hence the divide
 								// by 100.
 								if (d <= hue_SG && ds <= saturation_SG/100.0f && db <= brightness_SG/100.0f) { 
-									// continue skips the shared nsum += 4 below, so the offset is
+									// continue skips the shared index += 4 below, so the index is
 									// advanced here.
-									nsum +=4;
+									index +=4;
 									continue;							
 								};
 
 								// Gray scale
-								argbValues[nsum] =
-								argbValues[nsum+1] =
-								argbValues[nsum+2] =
+								argbValues[index] =
+								argbValues[index+1] =
+								argbValues[index+2] =
 								(byte)(0.29900 * red2 + 0.58700 * green2 + 0.11400 * blue2);
 								}
-							nsum +=4;
+							index +=4;
 						}
-						nsum +=pixelbyte;
+						index +=offset;
 					}					
 				
 					//Release an address of the array
@@ -1007,11 +1007,11 @@ namespace CaptureScreen {
 						IntPtr ptr = bmpData.Scan0;
 					
 						//Put the byte array
-						int line = bmpData.Stride;
+						int stride = bmpData.Stride;
 	
-						int pixelbyte = line - (bp.Width * 4);
+						int offset = stride - (bp.Width * 4);
 					
-						int bytes = line * bp.Height;
+						int bytes = stride * bp.Height;
 	
 						byte[] argbValues = new byte[bytes];
 						System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -1019,7 +1019,7 @@ namespace CaptureScreen {
 						0,
 						bytes);
 			
-						int nsum =0; //Number of sum
+						int index =0;
 	
 						for (int j = 0; j < bp.Height; j++){
 							for (int i = 0; i < bp.Width; i++){
@@ -1028,15 +1028,15 @@ namespace CaptureScreen {
 				                    || (menu_selection.Checked == true && PointInSelectRect(i, j))) {
 									// Only exact RGB matches with the picked colour are cleared.
 									// Alpha set to 0 makes the pixel fully transparent.
-									if (argbValues[nsum]     == blue_user &&
-					                    argbValues[nsum + 1] == green_user &&
-					                    argbValues[nsum + 2] == red_user) {
-										argbValues[nsum + 3] = (byte)0;
+									if (argbValues[index]     == blue_user &&
+					                    argbValues[index + 1] == green_user &&
+					                    argbValues[index + 2] == red_user) {
+										argbValues[index + 3] = 0;
 									};
 								}
-								nsum +=4;
+								index +=4;
 							}
-							nsum +=pixelbyte;
+							index +=offset;
 						}					
 					
 						//Release an address of the array
@@ -1095,11 +1095,11 @@ namespace CaptureScreen {
 						IntPtr ptr = bmpData.Scan0;
 					
 						//Put the byte array
-						int line = bmpData.Stride;
+						int stride = bmpData.Stride;
 	
-						int pixelbyte = line - (bp.Width * 4);
+						int offset = stride - (bp.Width * 4);
 					
-						int bytes = line * bp.Height;
+						int bytes = stride * bp.Height;
 	
 						byte[] argbValues = new byte[bytes];
 						System.Runtime.InteropServices.Marshal.Copy(ptr,
@@ -1110,16 +1110,16 @@ namespace CaptureScreen {
 						byte green2;
 						byte red2;
 
-						int nsum =0; //Number of sum
+						int index =0;
 	
 						for (int j = 0; j < bp.Height; j++){					
 							for (int i = 0; i < bp.Width; i++){ 
 								if (menu_selection.Checked == false
 				                    || (select_rect.Width == 0 && select_rect.Height == 0)
 				                    || (menu_selection.Checked == true && PointInSelectRect(i, j))) {
-									blue2 = argbValues[nsum];
-									green2 = argbValues[nsum + 1];
-									red2 = argbValues[nsum + 2];
+									blue2 = argbValues[index];
+									green2 = argbValues[index + 1];
+									red2 = argbValues[index + 2];
 
 									Color c2 = Color.FromArgb(red2, green2, blue2);
 									float h2, s2, b2;
@@ -1138,11 +1138,11 @@ namespace CaptureScreen {
 									// thresholds. Here matching pixels become transparent instead
 									// of kept.
 									if (d <= hue_ST && ds <= saturation_ST/100.0f && db <= brightness_ST/100.0f)
-										argbValues[nsum + 3] = (byte)0;  //Transparency
+										argbValues[index + 3] = 0;  //Transparency
 									}
-								nsum +=4;
+								index +=4;
 							}
-							nsum +=pixelbyte;
+							index +=offset;
 						}					
 					
 						//Release an address of the array

@@ -146,17 +146,17 @@ namespace CaptureScreen
 					}
 
 					string[] result = null;
-					string modifiers = "";
+					string command = "";
 					string userHotkeyS = "";
 					// The remaining lines are "name=key" pairs; only names already in hotkeysList
 					// are taken, and a key text not in showHotkeysList2 throws and resets
 					// everything to defaults.
 					while ((str = sr.ReadLine()) != null) {
 						result = str.Split('=');
-						modifiers = result[0];
+						command = result[0];
 						userHotkeyS = result[1];
-						if (hotkeysList.ContainsKey(modifiers)) {
-							hotkeysList[modifiers] = Options.showHotkeysList2[userHotkeyS];
+						if (hotkeysList.ContainsKey(command)) {
+							hotkeysList[command] = Options.showHotkeysList2[userHotkeyS];
 						}
 					}
 				}
@@ -325,7 +325,7 @@ namespace CaptureScreen
 				}
 
 				//contrast
-				double rr;
+				double c;
 
 				index = 0;
 				for (int y = 0; y < bp.Height; y++) {
@@ -336,40 +336,40 @@ namespace CaptureScreen
 							red = bytes[index + 2];
 
 							//Contrast red
-							rr = red / 255.0;
-							rr -= 0.5;
-							rr *= contrast_BW_Sketch;
-							rr += 0.5;
-							rr *= 255;
-							if (rr < 0.0)
-								rr = 0;
-							if (rr > 255.0)
-								rr = 255;
-							bytes[index + 2] = (byte)rr;
+							c = red / 255.0;
+							c -= 0.5;
+							c *= contrast_BW_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index + 2] = (byte)c;
 
 							//Contrast green
-							rr = green / 255.0;
-							rr -= 0.5;
-							rr *= contrast_BW_Sketch;
-							rr += 0.5;
-							rr *= 255;
-							if (rr < 0.0)
-								rr = 0;
-							if (rr > 255.0)
-								rr = 255;
-							bytes[index + 1] = (byte)rr;
+							c = green / 255.0;
+							c -= 0.5;
+							c *= contrast_BW_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index + 1] = (byte)c;
 
 							//Contrast blue
-							rr = blue / 255.0;
-							rr -= 0.5;
-							rr *= contrast_BW_Sketch;
-							rr += 0.5;
-							rr *= 255;
-							if (rr < 0.0)
-								rr = 0;
-							if (rr > 255.0)
-								rr = 255;
-							bytes[index] = (byte)rr;
+							c = blue / 255.0;
+							c -= 0.5;
+							c *= contrast_BW_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index] = (byte)c;
 
 						}
 						index += 4;
@@ -383,7 +383,7 @@ namespace CaptureScreen
 				// Unlock the bits.
 				bp.UnlockBits(bmpData);
 
-				picScreen.Image = (Bitmap)bp;
+				picScreen.Image = bp;
 
 				if (menu_Show_Size.Checked) {
 					Text = w + " x " + h + " - " + string_Text;
@@ -550,8 +550,8 @@ namespace CaptureScreen
 
 				//contrast and user color
 
-				double vv;
-				double wr;
+				double gray;
+				double c;
 
 				index = 0;
 				for (int y = 0; y < bp.Height; y++) {
@@ -562,40 +562,40 @@ namespace CaptureScreen
 							red = bytes[index + 2];
 
 							//Contrast red
-							wr = red / 255.0;
-							wr -= 0.5;
-							wr *= contrast_UniColor_Sketch;
-							wr += 0.5;
-							wr *= 255;
-							if (wr < 0.0)
-								wr = 0;
-							if (wr > 255.0)
-								wr = 255;
-							bytes[index + 2] = (byte)wr;
+							c = red / 255.0;
+							c -= 0.5;
+							c *= contrast_UniColor_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index + 2] = (byte)c;
 
 							//Contrast green
-							wr = green / 255.0;
-							wr -= 0.5;
-							wr *= contrast_UniColor_Sketch;
-							wr += 0.5;
-							wr *= 255;
-							if (wr < 0.0)
-								wr = 0;
-							if (wr > 255.0)
-								wr = 255;
-							bytes[index + 1] = (byte)wr;
+							c = green / 255.0;
+							c -= 0.5;
+							c *= contrast_UniColor_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index + 1] = (byte)c;
 
 							//Contrast blue
-							wr = blue / 255.0;
-							wr -= 0.5;
-							wr *= contrast_UniColor_Sketch;
-							wr += 0.5;
-							wr *= 255;
-							if (wr < 0.0)
-								wr = 0;
-							if (wr > 255.0)
-								wr = 255;
-							bytes[index] = (byte)wr;
+							c = blue / 255.0;
+							c -= 0.5;
+							c *= contrast_UniColor_Sketch;
+							c += 0.5;
+							c *= 255;
+							if (c < 0.0)
+								c = 0;
+							if (c > 255.0)
+								c = 255;
+							bytes[index] = (byte)c;
 
 							blue = bytes[index];
 							green = bytes[index + 1];
@@ -604,22 +604,22 @@ namespace CaptureScreen
 							// After contrast, pixels darker than a threshold become the chosen
 							// colour; the threshold rises with the contrast setting (100, 200,
 							// then 220) so stronger contrast paints more of the image.
-							vv = 0.299 * red + 0.587 * green + 0.114 * blue;
+							gray = 0.299 * red + 0.587 * green + 0.114 * blue;
 
 							if (contrast_UniColor_Sketch < 10) {
-								if (vv < 100) {
+								if (gray < 100) {
 									bytes[index] = (byte)(blue_user);
 									bytes[index + 1] = (byte)(green_user);
 									bytes[index + 2] = (byte)(red_user);
 								}
 							} else if (contrast_UniColor_Sketch >= 10 && contrast_UniColor_Sketch < 20) {
-								if (vv < 200) {
+								if (gray < 200) {
 									bytes[index] = (byte)(blue_user);
 									bytes[index + 1] = (byte)(green_user);
 									bytes[index + 2] = (byte)(red_user);
 								}
 							} else if (contrast_UniColor_Sketch >= 20) {
-								if (vv < 220) {
+								if (gray < 220) {
 									bytes[index] = (byte)(blue_user);
 									bytes[index + 1] = (byte)(green_user);
 									bytes[index + 2] = (byte)(red_user);
@@ -637,7 +637,7 @@ namespace CaptureScreen
 				// Unlock the bits.
 				bp.UnlockBits(bmpData);
 
-				picScreen.Image = (Bitmap)bp;
+				picScreen.Image = bp;
 
 				if (menu_Show_Size.Checked) {
 					Text = w + " x " + h + " - " + string_Text;
@@ -712,7 +712,7 @@ namespace CaptureScreen
 				// Convolution locks bp again by itself, so the grey pass must unlock first.
 				Convolution();
 
-				picScreen.Image = (Bitmap)bp;
+				picScreen.Image = bp;
 
 				if (menu_Show_Size.Checked) {
 					Text = w + " x " + h + " - " + string_Text;
@@ -746,7 +746,7 @@ namespace CaptureScreen
 			try {
 				Convolution();
 
-				picScreen.Image = (Bitmap)bp;
+				picScreen.Image = bp;
 				if (menu_Show_Size.Checked) {
 					Text = w + " x " + h + " - " + string_Text;
 					temp_Text = string_Text;

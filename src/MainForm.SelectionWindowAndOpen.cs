@@ -39,7 +39,7 @@ namespace CaptureScreen
 			else
 			{
 				if (!mouseDown) return;
-				// Outside selection mode, a left-button drag moves the whole form by the cursor's
+				// A drag that picScreen_MouseDown started moves the whole form by the cursor's
 				// offset from lastPoint.
 				Location = new Point(Left - (lastPoint.X - e.X), Top - (lastPoint.Y - e.Y));
 			}
@@ -48,7 +48,6 @@ namespace CaptureScreen
         private void picScreen_MouseUp(object sender, MouseEventArgs e)
 		{
 			mouseDown = false;
-			// lastPoint is set on mouse up; the move above measures against it.
 			lastPoint = new Point(e.X, e.Y);
 		}
 
@@ -318,7 +317,7 @@ namespace CaptureScreen
 					// 2000x1000 on a 1920x1080 screen gives 1912 wide and 956 high.
 					if (i.Height > mh - 40 || i.Width > mw - 8)
 					{
-						double r = (double)i.Height / (double)i.Width;
+						double r = (double)i.Height / i.Width;
 						if (i.Height > i.Width)
 						{
 							this.Height = mh - 50;
@@ -403,7 +402,7 @@ namespace CaptureScreen
 					Marshal.Copy(ptr, rgbValues, 0, numOfBytes);
 					Marshal.Copy(ptr2, rgb_Overlap, 0, numOfBytes);
 					int sourceIndex = 0;
-					double c = 0, cr = 0, cg = 0;
+					double blue = 0, green = 0, red = 0;
 					// om_transparency is read as a percentage. 0 keeps the current image, 100
 					// takes the second image, and 50 averages them. Example: at 30, channels 200
 					// and 100 give 0.7*200 + 0.3*100 = 170.
@@ -419,18 +418,17 @@ namespace CaptureScreen
 								((select_rect.Width == 0 && select_rect.Height == 0) || 
 								(menu_selection.Checked &&	PointInSelectRect(j, i))))
 							{
-								// The comments name channels by byte offset, B, G, R; the names c,
-								// cr, cg do not match the channels they hold. Alpha is left as it
-								// is. The cast to byte truncates, so 170.9 becomes 170.
-								c = (1 - a) * rgbValues[sourceIndex] + a * rgb_Overlap[sourceIndex];	//Blue
-								cr = (1 - a) * rgbValues[sourceIndex + 1] + a * rgb_Overlap[sourceIndex + 1];	//Green
-								cg = (1 - a) * rgbValues[sourceIndex + 2] + a * rgb_Overlap[sourceIndex + 2];	//Red
+								// Alpha is left as it is. The cast to byte truncates, so 170.9
+								// becomes 170.
+								blue = (1 - a) * rgbValues[sourceIndex] + a * rgb_Overlap[sourceIndex];	//Blue
+								green = (1 - a) * rgbValues[sourceIndex + 1] + a * rgb_Overlap[sourceIndex + 1];	//Green
+								red = (1 - a) * rgbValues[sourceIndex + 2] + a * rgb_Overlap[sourceIndex + 2];	//Red
 								// These values stay within 0 to 255 when a is between 0 and 1. A
 								// percentage outside 0 to 100 would produce values out of range
 								// before the cast.
-								rgbValues[sourceIndex] = (byte)(c);
-								rgbValues[sourceIndex + 1] = (byte)(cr);
-								rgbValues[sourceIndex + 2] = (byte)(cg);
+								rgbValues[sourceIndex] = (byte)(blue);
+								rgbValues[sourceIndex + 1] = (byte)(green);
+								rgbValues[sourceIndex + 2] = (byte)(red);
 							}
 							sourceIndex += 4;
 						}	
@@ -638,24 +636,24 @@ namespace CaptureScreen
 								// the overlap buffer.
 								if (om_select_operator == "AND") 
 								{
-									if (om_blue_channel) rgbValues[sourceIndex] = (byte)((int)rgbValues[sourceIndex] & (int)rgb_Overlap[sourceIndex]);
-									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)((int)rgbValues[sourceIndex + 1] & (int)rgb_Overlap[sourceIndex + 1]);
-									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)((int)rgbValues[sourceIndex + 2] & (int)rgb_Overlap[sourceIndex + 2]);
-									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)((int)rgbValues[sourceIndex + 3] & (int)rgb_Overlap[sourceIndex + 3]);
+									if (om_blue_channel) rgbValues[sourceIndex] = (byte)(rgbValues[sourceIndex] & rgb_Overlap[sourceIndex]);
+									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)(rgbValues[sourceIndex + 1] & rgb_Overlap[sourceIndex + 1]);
+									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)(rgbValues[sourceIndex + 2] & rgb_Overlap[sourceIndex + 2]);
+									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)(rgbValues[sourceIndex + 3] & rgb_Overlap[sourceIndex + 3]);
 								}
 								else if (om_select_operator == "OR") 
 								{
-									if (om_blue_channel) rgbValues[sourceIndex] = (byte)((int)rgbValues[sourceIndex] | (int)rgb_Overlap[sourceIndex]);
-									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)((int)rgbValues[sourceIndex + 1] | (int)rgb_Overlap[sourceIndex + 1]);
-									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)((int)rgbValues[sourceIndex + 2] | (int)rgb_Overlap[sourceIndex + 2]);
-									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)((int)rgbValues[sourceIndex + 3] | (int)rgb_Overlap[sourceIndex + 3]);
+									if (om_blue_channel) rgbValues[sourceIndex] = (byte)(rgbValues[sourceIndex] | rgb_Overlap[sourceIndex]);
+									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)(rgbValues[sourceIndex + 1] | rgb_Overlap[sourceIndex + 1]);
+									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)(rgbValues[sourceIndex + 2] | rgb_Overlap[sourceIndex + 2]);
+									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)(rgbValues[sourceIndex + 3] | rgb_Overlap[sourceIndex + 3]);
 								}
 								else if (om_select_operator == "XOR") 
 								{
-									if (om_blue_channel) rgbValues[sourceIndex] = (byte)((int)rgbValues[sourceIndex] ^ (int)rgb_Overlap[sourceIndex]);
-									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)((int)rgbValues[sourceIndex + 1] ^ (int)rgb_Overlap[sourceIndex + 1]);
-									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)((int)rgbValues[sourceIndex + 2] ^ (int)rgb_Overlap[sourceIndex + 2]);
-									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)((int)rgbValues[sourceIndex + 3] ^ (int)rgb_Overlap[sourceIndex + 3]);
+									if (om_blue_channel) rgbValues[sourceIndex] = (byte)(rgbValues[sourceIndex] ^ rgb_Overlap[sourceIndex]);
+									if (om_green_channel) rgbValues[sourceIndex + 1] = (byte)(rgbValues[sourceIndex + 1] ^ rgb_Overlap[sourceIndex + 1]);
+									if (om_red_channel) rgbValues[sourceIndex + 2] = (byte)(rgbValues[sourceIndex + 2] ^ rgb_Overlap[sourceIndex + 2]);
+									if (om_alpha_channel) rgbValues[sourceIndex + 3] = (byte)(rgbValues[sourceIndex + 3] ^ rgb_Overlap[sourceIndex + 3]);
 								}
 								else if (om_select_operator == "PLUS") 
 								{

@@ -18,8 +18,7 @@ namespace CaptureScreen
         public static string string_Text = "CaptureScreen";
 
         /// <summary>
-        /// Its size sets the capture width and height in the three capture handlers. When it is
-        /// null, the picture box size is used instead.
+        /// The last captured or opened picture, which None shows again.
         /// </summary>
         public static Bitmap bmp = new Bitmap(400, 300, PixelFormat.Format32bppArgb);    //The screenshot
         public static Bitmap bp = new Bitmap(400, 300, PixelFormat.Format32bppArgb);
@@ -34,7 +33,7 @@ namespace CaptureScreen
         public static int ratio1 = 1;            // Screenshot / Thumbnail Factor
         public static int ratio2 = 4;            // Screenshot / Thumbnail Factor
         public static bool free = false;         // Selection with a free ratio
-        public static bool ok = false;           // Selection mode allowed or not.
+        public static bool ok = false;           // Set by a dialog when the user confirms it
 
         private static int w = 400;              // Width of the copied region
         private static int h = 300;              // Height of the copied region
@@ -72,11 +71,11 @@ namespace CaptureScreen
 		public static Dictionary<Shortcut, String> showHotkeysList1 = new Dictionary<Shortcut, String>();
 		public static int tab_index = 0;                                        // Selected Tab Color Selection gui
 		
-		// Saturate/Green - Settings
+		// Selective GrayScale - Settings
 	    public static int hue_SG = 20;
 	    public static int saturation_SG = 100;
 	    public static int brightness_SG = 100;
-		// Sepia Tune - Settings
+		// Selective Transparent - Settings
 	    public static int hue_ST = 20;
 	    public static int saturation_ST = 100;
 	    public static int brightness_ST = 100;
@@ -129,7 +128,7 @@ namespace CaptureScreen
         public static int step_Green_minus = 25;        // Less Green
         public static int step_Blue_plus = 25;          // More Blue
         public static int step_Blue_minus = 25;         // Less Blue
-		// Brush - Settings
+		// Open/Capture and Mix - Settings
         public static int om_transparency = 50;
         /// <summary>
         /// Compared by exact string in the mix2 branch: AND, OR, XOR, PLUS, MINUS, MULTIPLICATION
@@ -275,8 +274,8 @@ namespace CaptureScreen
                     bp2.Dispose();
                 bp2 = new Bitmap(w, h, PixelFormat.Format32bppArgb);
                 
-                IntPtr hscrdc = GetDesktopWindow();
-                IntPtr hwdc = GetWindowDC(hscrdc);
+                IntPtr hdesktop = GetDesktopWindow();
+                IntPtr hwdc = GetWindowDC(hdesktop);
                 IntPtr hmemdc = CreateCompatibleDC(hwdc);
                 IntPtr hbitmap = CreateCompatibleBitmap(hwdc, w, h);
                 IntPtr holdbitmap = SelectObject(hmemdc, hbitmap);
@@ -292,7 +291,7 @@ namespace CaptureScreen
                 SelectObject(hmemdc, holdbitmap);
                 DeleteObject(hbitmap);
                 DeleteDC(hmemdc);
-                ReleaseDC(hscrdc, hwdc);
+                ReleaseDC(hdesktop, hwdc);
                 #endregion
 
                 #region Блокируем биты изобр-й в памяти.
@@ -360,15 +359,15 @@ namespace CaptureScreen
                                 {
                                     // Only B, G and R are blended. Alpha at posScan + 3 keeps the
                                     // current picture's value.
-                                    red = (1-tempFac) * rgbValues[posScan] + tempFac * rgbValues2[posScan];
+                                    blue = (1-tempFac) * rgbValues[posScan] + tempFac * rgbValues2[posScan];
                                     green = (1-tempFac) * rgbValues[posScan + 1] + tempFac * rgbValues2[posScan + 1];
-                                    blue = (1-tempFac) * rgbValues[posScan + 2] + tempFac * rgbValues2[posScan + 2];
+                                    red = (1-tempFac) * rgbValues[posScan + 2] + tempFac * rgbValues2[posScan + 2];
 
                                     // The cast truncates, e.g. 169.9 becomes 169. The weights add
                                     // up to 1, so the result stays within 0..255.
-                                    rgbValues[posScan] = (byte)red;
+                                    rgbValues[posScan] = (byte)blue;
                                     rgbValues[posScan + 1] = (byte)green;
-                                    rgbValues[posScan + 2] = (byte)blue;
+                                    rgbValues[posScan + 2] = (byte)red;
                                 }
                                 // posScan advances for every pixel, including skipped ones, so it
                                 // stays aligned with (j, k).
@@ -397,22 +396,20 @@ namespace CaptureScreen
                                    (menu_selection.Checked == true &&
                                    PointInSelectRect(j, k) == true)))
                                 {
-                                    // posScan holds blue and posScan + 2 holds red. Color.FromArgb
-                                    // below takes (red, green, blue) in that order from these
-                                    // variables.
-                                    r1 = rgbValues[posScan];
+                                    // posScan holds blue and posScan + 2 holds red.
+                                    b1 = rgbValues[posScan];
                                     g1 = rgbValues[posScan + 1];
-                                    b1 = rgbValues[posScan + 2];
-                                    Color c1 = Color.FromArgb(b1, g1, r1);
+                                    r1 = rgbValues[posScan + 2];
+                                    Color c1 = Color.FromArgb(r1, g1, b1);
                                     // GetBrightness is HSL lightness, (max + min) / 2 in 0..1. For
                                     // example, (200,200,200) gives about 0.78 and (100,100,100)
                                     // about 0.39.
                                     float lum1 = c1.GetBrightness();
 
-                                    r2 = rgbValues2[posScan];
+                                    b2 = rgbValues2[posScan];
                                     g2 = rgbValues2[posScan + 1];
-                                    b2 = rgbValues2[posScan + 2];
-                                    Color c2 = Color.FromArgb(b2, g2, r2);
+                                    r2 = rgbValues2[posScan + 2];
+                                    Color c2 = Color.FromArgb(r2, g2, b2);
                                     float lum2 = c2.GetBrightness();
 
                                     if (om_lum_sup == true)
@@ -921,7 +918,6 @@ namespace CaptureScreen
         {
             menu_bar2.Visible = true;
             menu_bar3.Visible = true;
-            menu_bar3.Visible = true;
             menu_bar4.Visible = true;
             menu_bar5.Visible = true;
             menu_bar6.Visible = true;
@@ -944,7 +940,6 @@ namespace CaptureScreen
         {
             menu_bar2.Visible = false;
             menu_bar3.Visible = false;
-            menu_bar3.Visible = false;
             menu_bar4.Visible = false;
             menu_bar5.Visible = false;
             menu_bar6.Visible = false;
@@ -960,7 +955,6 @@ namespace CaptureScreen
             menu_No_Border_Mode.Visible = false;
             menu_selection.Visible = false;
             menu_Options.Visible = false;
-            menu_Exit.Visible = false;
             menu_Exit.Visible = false;
         }
         #endregion

@@ -180,17 +180,13 @@ static void free_dc(struct dc *d)
 /* One colour channel of an X pixel, scaled to 0..255. */
 static uint32_t channel(unsigned long pixel, unsigned long mask)
 {
-    int shift = 0;
-    unsigned long max;
     if (!mask)
         return 0;
     while (!(mask & 1)) {
         mask >>= 1;
         pixel >>= 1;
-        shift++;
     }
-    max = mask;
-    return (uint32_t)((pixel & mask) * 255 / max);
+    return (uint32_t)((pixel & mask) * 255 / mask);
 }
 
 HWND GetDesktopWindow(void)

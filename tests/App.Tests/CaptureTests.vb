@@ -87,7 +87,7 @@ Public Class CaptureTests
         Assert.Null(form.Image)
     End Sub
 
-    ''' <summary>The selection (30,20)-(230,170) as the picture box paints it.</summary>
+    ''' <summary>The whole picture box as it paints itself.</summary>
     Function Shown(ByVal form As CaptureImageBox) As Bitmap
         Dim pic As PictureBox = Picture(form)
         Dim shot As New Bitmap(pic.Width, pic.Height)

@@ -10,7 +10,8 @@ namespace CaptureScreen.Tests
 {
 	/// <summary>
 	/// While alive, runs act once on each visible form that match accepts and counts them. Unlike
-	/// Ui.OnDialog it also counts forms that never show, and stops when disposed.
+	/// Ui.OnDialog it takes every such form, not only the first, so its count also tells when a
+	/// dialog did not show; it stops when disposed.
 	/// </summary>
 	sealed class DialogWatch : IDisposable
 	{
